@@ -1,0 +1,9 @@
+Imports System.xml
+
+''' <summary>
+''' Declares no members, so an instance has only Object behavior.
+''' </summary>
+Public Class Class_XML
+
+
+End Class

@@ -1,0 +1,470 @@
+Option Strict On
+Option Explicit On
+
+Public NotInheritable Class Form_Intro
+
+
+  Public Declare Ansi Function CharToOemA Lib "user32.dll" (ByVal lpszSrc As String, ByVal lpszDst As String) As Integer
+
+
+  Private Sub Splash_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Dim obj As New Modul_INI_Datei.INIDatei
+    Dim PVL As String = ""
+
+    Dim PVW As String = ""
+    Dim SVL As String = ""
+    Dim SVW As String = ""
+    Dim LVL As String = ""
+    Dim LVW As String = ""
+    Dim Verbindlichkeit As String = ""
+    Dim emsgnr As String = ""
+
+    'keine aussergwöhnlichen ausgaben vor der splashscreen
+    appPath = System.Environment.GetEnvironmentVariable("appdata") & "\tb-logger"
+    prgPath = System.Windows.Forms.Application.StartupPath
+
+    ServerPath = "http://tb-logger.example/"
+    ServerUpdatePath = "http://update.example/"
+
+    Registry_Zweig_anlegen("HKCU", "Software", "tblogger")
+
+    'Appdata Verzeichnis checken und ggf anlegen
+    If Not System.IO.Directory.Exists(appPath) Then
+      'Existiert nicht und wird deshalb angelegt
+      System.IO.Directory.CreateDirectory(appPath)
+    End If
+
+    'Loglevel aus der Reg auslesen oder anlegen
+    Puffer = ""
+    Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "Logging", False)
+    If Puffer = "" Then Puffer = "false"
+    LogLevel.Log = CBool(Puffer)
+
+    Puffer = ""
+    Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "LoggingHisto", False)
+    If Puffer = "" Then Puffer = "false"
+    LogLevel.LogHisto = CBool(Puffer)
+
+    Puffer = ""
+    Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "LoggingUpdate", False)
+    If Puffer = "" Then Puffer = "false"
+    LogLevel.LogUpdate = CBool(Puffer)
+
+    Puffer = ""
+    Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "LoggingLogin", False)
+    If Puffer = "" Then Puffer = "false"
+    LogLevel.LogLogin = CBool(Puffer)
+
+    Puffer = ""
+    Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "LoggingTB", False)
+    If Puffer = "" Then Puffer = "false"
+    LogLevel.LogTB = CBool(Puffer)
+
+    Puffer = ""
+    Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "LoggingGC", False)
+    If Puffer = "" Then Puffer = "false"
+    LogLevel.LogGC = CBool(Puffer)
+
+    LogPath = System.Environment.GetEnvironmentVariable("appdata") & "\tb-logger"
+    LogFile = LogPath & "\tb-logger." & Now.Year.ToString & "." & Now.Month.ToString & "." & Now.Day.ToString & ".log"
+
+    If LogLevel.Log Then
+      writeLog(LogFile, "Programmstart")
+      writeLog(LogFile, Environment.OSVersion.VersionString.ToString)
+      writeLog(LogFile, getWMIInfo("OSArchitecture", "Win32_OperatingSystem"))
+      Dim myBrowser As New System.Windows.Forms.WebBrowser
+      writeLog(LogFile, "IE Version: " & myBrowser.Version.ToString)
+      myBrowser.Dispose()
+    End If
+
+    'Checkbox für black auto aus der Reg auslesen
+    Puffer = ""
+    Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "DivAutoBlack", False)
+    If Puffer = "" Then Puffer = "false"
+    Form_Einstellungen.chk_auto_black.Checked = CBool(Puffer)
+
+    'Checkbox für HistoToleranz aus der Reg auslesen
+    Puffer = ""
+    Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "DivHistoToleranz", False)
+    If Puffer = "" Then Puffer = "false"
+    Form_Einstellungen.chk_HistoToleranz.Checked = CBool(Puffer)
+
+    'ProxyURL aus der Reg auslesen
+    Puffer = ""
+    Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "ProxyUrl", False)
+    ProxyData.Url = Puffer
+
+    'ProxyDomain aus der Reg auslesen
+    Puffer = ""
+    Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "ProxyDomain", False)
+    ProxyData.Domain = Puffer
+
+    'ProxyUser aus der Reg auslesen
+    Puffer = ""
+    Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "ProxyUser", False)
+    ProxyData.Username = Puffer
+
+    'ProxyPW aus der Reg auslesen
+    Puffer = ""
+    Puffer = decrypt("<PROXY_PASSWORD_KEY>", Registry_Wert_lesen("HKCU", "Software\tblogger", "ProxyPasswort", False))
+    ProxyData.Passwort = Puffer
+
+    Cursor = Cursors.WaitCursor
+
+    ' Text des Anwendungstitel festlegen.
+
+    If My.Application.Info.Title <> "" Then
+      ApplicationTitle.Text = My.Application.Info.Title
+    Else
+      ApplicationTitle.Text = System.IO.Path.GetFileNameWithoutExtension(My.Application.Info.AssemblyName)
+    End If
+
+    ' Text des Versionsabschnitts festlegen.
+    Version.Text = "Programmversion " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision
+
+    serverFile = System.String.Concat(AppPath, "\server.ini")
+    languageFile = System.String.Concat(AppPath, "\language.ini")
+
+    'Version umwandlunge für typgerechtem Vergleich
+    PVL = String.Format("{0:000}.{1:000}.{2:000}", My.Application.Info.Version.Major, My.Application.Info.Version.Minor, My.Application.Info.Version.Revision)
+    Programmversion = "TB-Logger " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision
+
+    ' Installierte Serverversion lesen
+    If My.Computer.FileSystem.FileExists(serverFile) Then
+      obj.Pfad = serverFile
+      SVL = String.Format("{0:000}", Val(obj.WertLesen("version", "Version")))
+      lbl_server.Text = System.String.Concat("Serverdateiversion ", String.Format("{0:000}", Val(SVL)))
+    End If
+
+    ' Installierte Languageversion lesen
+    If My.Computer.FileSystem.FileExists(LanguageFile) Then
+      obj.Pfad = languageFile
+      LVL = String.Format("{0:000}", Val(obj.WertLesen("version", "Version")))
+      lbl_language.Text = System.String.Concat("Languagedateiversion ", String.Format("{0:000}", Val(LVL)))
+    End If
+
+    If LogLevel.LogUpdate Then writeLog(LogFile, "PVL = " & PVL)
+    If LogLevel.LogUpdate Then writeLog(LogFile, "SVL = " & SVL)
+    If LogLevel.LogUpdate Then writeLog(LogFile, "LVL = " & LVL)
+
+    ' Urheberrechtsinformationen anzeigen.
+    Copyright.Text = My.Application.Info.Copyright
+
+    ' Iniversion übergeben
+    IniVer = SVL & "." & LVL
+
+    'Sprache prüfen und setzen
+    Puffer = ""
+    Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "Language", False)
+    language = Puffer
+    If language = "" Then
+      If LogLevel.LogUpdate Then writeLog(LogFile, "keine Sprachinfo. Setze auf GER")
+      language = "GER"
+      Registry_Wert_schreiben("HKCU", "software\tblogger", "Language", language)
+    End If
+
+    'Languagedatei lesen
+    If My.Computer.FileSystem.FileExists(languageFile) Then
+
+      setLanguage()
+      If LogLevel.LogUpdate Then writeLog(LogFile, "Sprache geladen")
+
+    Else
+
+      'Languagefile existiert nicht
+      If LogLevel.LogUpdate Then writeLog(LogFile, "keine Sprachdatei gefunden")
+
+    End If
+
+    'Hauptfenser and GAS
+    Me.Show()
+    System.Windows.Forms.Application.DoEvents()
+
+    'Begin der Versionsdownloads
+    'Wenn Nodl exists dann keinen Download vornehmen
+    'ggf. die alte verison löschen und dann laden
+    serverFile = System.String.Concat(AppPath, "\version.ini")
+    If Not My.Computer.FileSystem.FileExists(AppPath & "\nodl") Then
+      'Nodl not exists
+
+      If My.Computer.FileSystem.FileExists(serverFile) Then
+        ' Version.ini löschen wenn sie noch im Verzeichnis existiert
+        My.Computer.FileSystem.DeleteFile(serverFile)
+      End If
+
+      DownloadOk = False
+      DownloadOk = DownloadItem(ServerPath & "version.ini", "version.ini", AppPath & "\", Nothing, ProxyData)
+      If Not DownloadOk Then
+        Timer1.Enabled = True
+        If LogLevel.LogUpdate Then writeLog(LogFile, "Version.ini nicht heruntergeladen")
+        Exit Sub
+      End If
+    Else 'Nodl exists
+      If LogLevel.LogUpdate Then writeLog(LogFile, "nodl gefunden. Benutze lokale Version.ini")
+    End If
+
+    If LogLevel.LogUpdate Then writeLog(LogFile, "Version.ini heruntergeladen")
+    obj.Pfad = serverFile
+    ' Nur die aktuelle Programmversion lesen
+    PVW = obj.WertLesen("net", "version")
+    SVW = obj.WertLesen("net", "server")
+    LVW = obj.WertLesen("net", "language")
+    Verbindlichkeit = obj.WertLesen("net", "verbindlich")
+    urlUmleitung = obj.WertLesen("net", "url")
+    If LogLevel.LogUpdate Then writeLog(LogFile, "PVW = " & PVW)
+    If LogLevel.LogUpdate Then writeLog(LogFile, "SVW = " & SVW)
+    If LogLevel.LogUpdate Then writeLog(LogFile, "LVW = " & LVW)
+
+    Dim pmsgnr As Integer = CInt(Val(obj.WertLesen("net", "pmsg")))
+    Dim zaehler As Integer
+
+    'Meldungen testen und ggf Anzeigen
+    For zaehler = 1 To pmsgnr
+      'permanente Meldung anzeigen
+      MsgBox(obj.WertLesen("net", "pmsg" & CStr(zaehler)), CType(MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, MsgBoxStyle), "Info")
+    Next
+    If LogLevel.LogUpdate Then writeLog(LogFile, "Permanente Meldungen angezeigt")
+
+    Dim emsg As Integer = CInt(Val(obj.WertLesen("net", "emsg")))
+    Dim i As Integer
+    'Testen welche einmalige Meldung noch nicht angezeigt wurden
+    For i = 1 To emsg
+      Puffer = ""
+      Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "emsg" & CStr(i), False)
+      emsgnr = Puffer
+      If emsgnr <> obj.WertLesen("net", "emsgnr" & CStr(i)) Then
+        Registry_Wert_schreiben("HKCU", "software\tblogger", "emsg" & CStr(i), obj.WertLesen("net", "emsgnr" & CStr(i)))
+        MsgBox(obj.WertLesen("net", "emsg" & CStr(i)), CType(MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, MsgBoxStyle), "Info")
+      End If
+    Next
+    If LogLevel.LogUpdate Then writeLog(LogFile, "Einmalige Meldungen angezeigt")
+
+    obj = Nothing
+
+    If Not My.Computer.FileSystem.FileExists(appPath & "\nodel") Then
+      'Nodel not exists
+      If My.Computer.FileSystem.FileExists(serverFile) Then
+        ' Version.ini löschen wenn sie noch im Verzeichnis existiert
+        My.Computer.FileSystem.DeleteFile(serverFile)
+        If LogLevel.LogUpdate Then writeLog(LogFile, "version.ini geloescht")
+      End If
+    Else 'Nodel exists
+      If LogLevel.LogUpdate Then writeLog(LogFile, "nodel gefunden. version.ini wird nicht geloescht")
+    End If
+
+    ' Programmeversion in Labels schreiben
+    Dim EingabeArray() As String
+    EingabeArray = Split(PVW, ".")
+    lbl_Webver.Text = "Programmversion im Web: " & Val(EingabeArray(0)) & "." & Val(EingabeArray(1)) & "." & Val(EingabeArray(2))
+    lbl_WEBsver.Text = System.String.Concat("Serverdatei im Web: ", SVW)
+    lbl_WEBlanguage.Text = System.String.Concat("Languagedatei im Web: ", LVW)
+
+    Cursor = Cursors.Default
+
+    'update für die Haupteinheiten
+
+    'alte und neue Hauptversion vergleichen
+    If PVW > PVL Then
+      If LogLevel.LogUpdate Then writeLog(LogFile, "PVW > PVL")
+
+      If Verbindlichkeit = "" Then
+        If LogLevel.LogUpdate Then writeLog(LogFile, "Update ist nicht verbindlich")
+
+        answer = MsgBox(splashNeueVersion1 & "Programversion" & splashNeueVersion2 & vbCrLf & splashDownload, MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "Info")
+        If answer = vbYes Then
+          If LogLevel.LogUpdate Then writeLog(LogFile, "Update zugestimmt")
+
+          ProgressBar1.Visible = True
+          DownloadOk = False
+          DownloadOk = DownloadItem(ServerPath & "TB-Logger.exe", "TB-Logger.ex", AppPath & "\", ProgressBar1, ProxyData)
+          If Not DownloadOk Then
+            If LogLevel.LogUpdate Then writeLog(LogFile, "Programmdownload fehlgeschlagen")
+
+            Exit Sub
+          End If
+
+          If LogLevel.LogUpdate Then writeLog(LogFile, "Programmdownload abgeschlossen")
+          call_update("TB-Logger.ex", "TB-Logger.exe", PVL, PVW)
+        End If
+
+      Else 'Update ist verbindlich
+        If LogLevel.LogUpdate Then writeLog(LogFile, "Update ist verbindlich")
+
+        answer = MsgBox(splashNeueVersion1 & "Programversion" & splashNeueVersion2 & vbCrLf & splashVerbindlich & vbCrLf & splashDownload, CType(MsgBoxStyle.Critical Or MsgBoxStyle.YesNo, MsgBoxStyle), "Info")
+
+        If answer = vbYes Then
+          ProgressBar1.Visible = True
+          DownloadOk = False
+          DownloadOk = DownloadItem(ServerPath & "TB-Logger.exe", "TB-Logger.ex", AppPath & "\", ProgressBar1, ProxyData)
+          If Not DownloadOk Then
+            If LogLevel.LogUpdate Then writeLog(LogFile, "Programmdownload fehlgeschlagen")
+
+            Exit Sub
+          End If
+          If LogLevel.LogUpdate Then writeLog(LogFile, "Programmdownload abgeschlossen")
+          call_update("TB-Logger.ex", "TB-Logger.exe", PVL, PVW)
+
+        Else 'nicht Update zugestimmt. Keine Versionsanzeige der aktuellen Version (Versionsverwirrung sonst)
+          If LogLevel.LogUpdate Then writeLog(LogFile, "Update vom User abgelehnt")
+          'Ende der Sysiphustätigkeit 
+          If LogLevel.Log Then writeLog(LogFile, "Programmende Update")
+          End
+        End If 'Ende des Verbindlichkeitstests
+      End If 'Ende des Update
+
+    End If 'Ende des Hauptversioncheck
+
+    'Update für die Serverdatei    
+    If SVW > SVL Then
+      If LogLevel.LogUpdate Then writeLog(LogFile, "SVW > SVL")
+
+      answer = MsgBox(splashNeueVersion1 & "Server.ini" & splashNeueVersion2 & vbCrLf & splashDownload, CType(MsgBoxStyle.Information Or MsgBoxStyle.YesNo, MsgBoxStyle), "Info")
+      If answer = vbYes Then
+        ' Server.ini löschen wenn sie noch im Verzeichnis existiert
+        serverFile = System.String.Concat(AppPath, "\server.ini")
+        If My.Computer.FileSystem.FileExists(serverFile) Then
+          My.Computer.FileSystem.DeleteFile(serverFile)
+          If LogLevel.LogUpdate Then writeLog(LogFile, "alte Server.ini geloescht")
+        End If
+      Else
+        If LogLevel.LogUpdate Then writeLog(LogFile, "Update vom User abgelehnt")
+      End If
+    End If
+
+    'Update für die Languagedatei
+    If LVW > LVL Then
+      If LogLevel.LogUpdate Then writeLog(LogFile, "LVW > LVL")
+
+      answer = MsgBox(splashNeueVersion1 & "Language.ini" & splashNeueVersion2 & vbCrLf & splashDownload, CType(MsgBoxStyle.Information Or MsgBoxStyle.YesNo, MsgBoxStyle), "Info")
+
+      If answer = vbYes Then
+        ' Language.ini löschen wenn sie noch im Verzeichnis existiert
+        languageFile = System.String.Concat(AppPath, "\language.ini")
+        If My.Computer.FileSystem.FileExists(languageFile) Then
+          My.Computer.FileSystem.DeleteFile(languageFile)
+          If LogLevel.LogUpdate Then writeLog(LogFile, "alte language.ini geloescht")
+        End If
+      Else
+        If LogLevel.LogUpdate Then writeLog(LogFile, "Update vom User abgelehnt")
+      End If
+    End If
+
+    If My.Computer.FileSystem.FileExists(appPath & "\" & "Update.exe") Then
+      ' alte Update.exe löschen wenn noch vorhanden
+      My.Computer.FileSystem.DeleteFile(appPath & "\Update.exe")
+      If LogLevel.LogUpdate Then writeLog(LogFile, "alte Update.exe geloescht")
+    End If
+
+    Timer1.Enabled = True
+
+  End Sub
+
+
+  Private Sub call_update(ByVal neueDatei As String, ByVal alteDatei As String, ByVal pvl As String, ByVal pvw As String)
+    'laden der Updatedatei
+    If My.Computer.FileSystem.FileExists(appPath & "\" & "Update.exe") Then
+      ' alte Update.exe löschen wenn noch vorhanden
+      My.Computer.FileSystem.DeleteFile(appPath & "\Update.exe")
+      If LogLevel.LogUpdate Then writeLog(LogFile, "alte Update.exe geloescht")
+    End If
+    Cursor = Cursors.WaitCursor
+
+    DownloadOk = False
+    DownloadOk = DownloadItem(ServerUpdatePath & "Update.exe", "Update.exe", AppPath & "\", ProgressBar1, ProxyData)
+
+    If Not DownloadOk Then
+      Timer1.Enabled = True
+      If LogLevel.LogUpdate Then writeLog(LogFile, "Fehler beim Download der Update.exe")
+      Exit Sub
+    End If
+    If LogLevel.LogUpdate Then writeLog(LogFile, "Update.exe heruntergeladen")
+
+    'update.ini anlegen
+    If My.Computer.FileSystem.FileExists(appPath & "\" & "update.ini") Then
+      ' update.ini löschen wenn sie noch im Verzeichnis existiert
+      My.Computer.FileSystem.DeleteFile(appPath & "\update.ini")
+      If LogLevel.LogUpdate Then writeLog(LogFile, "bestehende update.ini geloescht")
+    End If
+
+    Dim datei As System.IO.StreamWriter
+    datei = New System.IO.StreamWriter(appPath & "\update.ini", False)
+    datei.WriteLine("[update]")
+    datei.WriteLine("AppPath= " & Chr(34) & appPath & Chr(34))
+    datei.WriteLine("PrgPath= " & Chr(34) & prgPath & Chr(34))
+    datei.WriteLine("alteDatei= " & Chr(34) & alteDatei & Chr(34))
+    datei.WriteLine("neueDatei= " & Chr(34) & neueDatei & Chr(34))
+    datei.WriteLine("alteVersion= " & Chr(34) & pvl & Chr(34))
+    datei.WriteLine("neueVersion= " & Chr(34) & pvw & Chr(34))
+    datei.Close()
+
+    If LogLevel.LogUpdate Then writeLog(LogFile, "update.ini angelegt")
+
+    Try
+      Dim temppfad As String
+      temppfad = appPath
+      Dim psiDemo3 As New System.Diagnostics.ProcessStartInfo( _
+             System.IO.Path.Combine(temppfad, "Update.exe"), _
+             temppfad)
+      psiDemo3.WorkingDirectory = System.IO.Path.GetDirectoryName(psiDemo3.FileName)
+      psiDemo3.WindowStyle = ProcessWindowStyle.Normal
+      Process.Start(psiDemo3)
+      If LogLevel.LogUpdate Then writeLog(LogFile, "Update.exe gestartet")
+      If LogLevel.Log Then writeLog(LogFile, "Programmende Update.exe gestartet")
+      'Beende die Anwendung
+      End
+
+    Catch ex As Exception
+      MsgBox(splashUpdate1 & vbCrLf & splashUpdate2 & appPath & "\Update.exe" & splashUpdate3 & vbCrLf & splashUpdate4 & vbCrLf & vbCrLf & splashUpdate5, MsgBoxStyle.Information, splashUpdate6)
+      If LogLevel.LogUpdate Then writeLog(LogFile, "Fehler beim Start der Update.exe")
+      'Beende die Anwendung
+      End
+    End Try
+
+    Timer1.Enabled = True
+  End Sub
+
+
+  Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+    Timer1.Enabled = False
+    Hauptfenster_laden()
+  End Sub
+
+  Private Sub TextBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Hinweis.Click
+    Timer1.Enabled = False
+    cmd_weiter.Visible = True
+  End Sub
+
+  Private Sub TextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Hinweis.LostFocus
+    If Timer1.Enabled = True Then
+      Hauptfenster_laden()
+    End If
+  End Sub
+
+  Private Sub Hauptfenster_laden()
+    Timer1.Enabled = False
+
+    'Test ob installierter Browser brauchbar ist.
+    If LogLevel.LogUpdate Then writeLog(LogFile, "Teste den installierten Browser")
+    Try
+      Dim ie As New WebBrowser
+      ie.Navigate("about:blank")
+      Do
+        Application.DoEvents()
+        value = ie.ReadyState
+      Loop Until value = WebBrowserReadyState.Complete
+      ie = Nothing
+
+    Catch e As Exception
+      MsgBox(splashIEold1 & vbCrLf & splashIEold2, MsgBoxStyle.Critical, "Fehler")
+      If LogLevel.LogUpdate Then writeLog(LogFile, "Fehler beim installierten Browser.")
+      If LogLevel.Log Then writeLog(LogFile, "Programmende Browsercheck")
+      End
+    End Try
+
+    onLoadSperre = True
+    If LogLevel.LogUpdate Then writeLog(LogFile, "Updateframe ok. Lade Hauptfenster...")
+    Form_Hauptfenster.Show()
+    onLoadSperre = False
+  End Sub
+
+End Class

@@ -1,0 +1,73 @@
+Imports System.IO
+Imports System.Net
+Imports System.Text
+
+Module Modul_webRequest
+
+    ''' <summary>
+    ''' Shared by every requestHTML2 call so session cookies carry over between posts; requestHTML
+    ''' does not use it.
+    ''' </summary>
+    Private cookieContainer As New CookieContainer
+
+    Public Function requestHTML(ByVal Url As String) As String
+        Dim webRequest As WebRequest = WebRequest.Create(Url)
+        webRequest.Credentials = CredentialCache.DefaultCredentials
+        Dim webResponse As HttpWebResponse = DirectCast(webRequest.GetResponse(), HttpWebResponse)
+        ' The status description is compared without regard to case; any text other than "ok"
+        ' gives Nothing.
+        If webResponse.StatusDescription.ToLower <> "ok" Then
+            Return Nothing
+        End If
+        Dim responseStream As Stream = webResponse.GetResponseStream()
+        Dim myStreamReader As New StreamReader(responseStream)
+        Dim myResultString As String = myStreamReader.ReadToEnd()
+        myStreamReader.Close()
+        responseStream.Close()
+        webResponse.Close()
+        Return myResultString
+    End Function
+
+    Public Function requestHTML2(ByVal URL As String, ByVal PostData As String) As String
+        ' PostData should already be form-URL-encoded; ASCII turns any other character into '?'.
+        Dim data As Byte() = ASCIIEncoding.ASCII.GetBytes(PostData)
+
+        Dim webRequest As HttpWebRequest = DirectCast(HttpWebRequest.Create(URL), HttpWebRequest)
+        webRequest.CookieContainer = cookieContainer
+
+        webRequest.Method = "POST"
+        webRequest.Accept = "*/*"
+        webRequest.Headers.Add(HttpRequestHeader.AcceptLanguage, "de")
+        webRequest.Headers.Add("UA-CPU", "x86")
+        webRequest.Headers.Add(HttpRequestHeader.AcceptEncoding, "gzip, deflate")
+        webRequest.UserAgent = "Mozilla/4.0 (compatible; MSIE 7.0; Windows NT 6.0; WOW64; SLCC1; .NET CLR 2.0.50727; Media Center PC 5.0; .NET CLR 3.5.21022; .NET CLR 3.5.30729; .NET CLR 3.0.30618) "
+        webRequest.ContentType = "application/x-www-form-urlencoded"
+        ' Must equal the number of bytes written below, and must be set before GetRequestStream.
+        webRequest.ContentLength = data.Length
+
+        Dim reqStream As Stream = webRequest.GetRequestStream
+        reqStream.Write(data, 0, data.Length)
+        reqStream.Close()
+
+        Dim webResponse As HttpWebResponse = DirectCast(webRequest.GetResponse(), HttpWebResponse)
+        Dim respStream As Stream = webResponse.GetResponseStream()
+
+
+        If Not webResponse.Cookies Is Nothing AndAlso webResponse.Cookies.Count <> 0 Then
+
+            For Each myCookie As Cookie In webResponse.Cookies
+                MessageBox.Show(myCookie.ToString)
+            Next
+        End If
+
+        If webResponse.ContentEncoding.ToLower.Contains("gzip") Then
+            respStream = New System.IO.Compression.GZipStream(respStream, System.IO.Compression.CompressionMode.Decompress)
+        ElseIf webResponse.ContentEncoding.ToLower.Contains("deflate") Then
+            respStream = New System.IO.Compression.DeflateStream(respStream, System.IO.Compression.CompressionMode.Decompress)
+        End If
+
+        Dim httpResult As String = (New StreamReader(respStream, ASCIIEncoding.ASCII)).ReadToEnd()
+        Return httpResult
+    End Function
+
+End Module

@@ -1,0 +1,124 @@
+Imports Microsoft.Win32
+Module Module_Registry
+
+    '@ Registry Regedit Programmeinstellungen
+    ' neu
+    Public Sub Registry_Zweig_anlegen(ByVal Stamm As String, ByVal Pfad As String, ByVal Name As String)
+        ' Stamm must be "HKLM" or "HKCU"; any other value does nothing. If Pfad does not exist,
+        ' OpenSubKey returns Nothing and the next line throws to the caller. CreateSubKey just
+        ' opens Name if it already exists.
+        Dim Registry As RegistryKey
+
+        Select Case Stamm     ' Welcher Stammverzeichnis
+            Case "HKLM"
+                Registry = Microsoft.Win32.Registry.LocalMachine
+                Registry = Registry.OpenSubKey(Pfad & "\", True)
+                Registry.CreateSubKey(Name)
+                Registry.Close()
+            Case "HKCU"
+                Registry = Microsoft.Win32.Registry.CurrentUser
+                Registry = Registry.OpenSubKey(Pfad & "\", True)
+                Registry.CreateSubKey(Name)
+                Registry.Close()
+        End Select
+    End Sub
+
+    ' löschen
+    Public Sub Registry_Zweig_loeschen(ByVal Stamm As String, ByVal Pfad As String, ByVal Name As String)
+        ' DeleteSubKey throws if Name is missing or still has subkeys. As above, a missing Pfad
+        ' throws and other roots are ignored.
+        Dim Registry As RegistryKey
+
+
+        Select Case Stamm     ' Welcher Stammverzeichnis
+            Case "HKLM"
+                Registry = Microsoft.Win32.Registry.LocalMachine
+                Registry = Registry.OpenSubKey(Pfad & "\", True)
+                Registry.DeleteSubKey(Name)
+                Registry.Close()
+            Case "HKCU"
+                Registry = Microsoft.Win32.Registry.CurrentUser
+                Registry = Registry.OpenSubKey(Pfad & "\", True)
+                Registry.DeleteSubKey(Name)
+                Registry.Close()
+        End Select
+    End Sub
+
+    ' lesen
+    Public Function Registry_Wert_lesen(ByVal Stamm As String, ByVal Pfad As String, ByVal Name As String, Optional ByVal RO As Boolean = False) As String
+        ' Never throws: an unknown root, a missing key or value, or any error yields "". RO opens
+        ' the key read-only; a writable open under HKLM usually needs administrator rights and
+        ' without them ends in "".
+        Dim wert As String = ""
+        Dim Registry As RegistryKey
+
+        Try
+            Select Case Stamm     ' Welcher Stammverzeichnis
+                Case "HKLM"
+                    If RO = True Then
+                        Registry = Microsoft.Win32.Registry.LocalMachine
+                        Registry = Registry.OpenSubKey(Pfad & "\")
+                    Else
+                        Registry = Microsoft.Win32.Registry.LocalMachine
+                        Registry = Registry.OpenSubKey(Pfad & "\", True)
+                    End If
+                    ' GetValue returns an Object; a DWORD 5 arrives as "5", and a value that
+                    ' cannot become a String is caught and gives "".
+                    wert = Registry.GetValue(Name, "")
+                    Registry.Close()
+                Case "HKCU"
+                    If RO = True Then
+                        Registry = Microsoft.Win32.Registry.CurrentUser
+                        Registry = Registry.OpenSubKey(Pfad & "\")
+                    Else
+                        Registry = Microsoft.Win32.Registry.CurrentUser
+                        Registry = Registry.OpenSubKey(Pfad & "\", True)
+                    End If
+                    wert = Registry.GetValue(Name, "")
+                    Registry.Close()
+            End Select
+        Catch e As Exception
+
+        End Try
+        Return wert
+    End Function
+
+    ' schreiben
+    Public Sub Registry_Wert_schreiben(ByVal Stamm As String, ByVal Pfad As String, ByVal Name As String, ByVal Wert As String)
+        ' A String value is stored as REG_SZ, created if absent and overwritten otherwise. Writing
+        ' under HKLM needs administrator rights; errors reach the caller.
+        Dim Registry As RegistryKey
+
+        Select Case Stamm     ' Welcher Stammverzeichnis
+            Case "HKLM"
+                Registry = Microsoft.Win32.Registry.LocalMachine
+                Registry = Registry.OpenSubKey(Pfad & "\", True)
+                Registry.SetValue(Name, Wert)
+                Registry.Close()
+            Case "HKCU"
+                Registry = Microsoft.Win32.Registry.CurrentUser
+                Registry = Registry.OpenSubKey(Pfad & "\", True)
+                Registry.SetValue(Name, Wert)
+                Registry.Close()
+        End Select
+    End Sub
+
+    ' löschen
+    Public Sub Registry_Wert_loeschen(ByVal Stamm As String, ByVal Pfad As String, ByVal Name As String)
+        ' DeleteValue throws if Name does not exist under Pfad.
+        Dim Registry As RegistryKey
+
+        Select Case Stamm     ' Welcher Stammverzeichnis
+            Case "HKLM"
+                Registry = Microsoft.Win32.Registry.LocalMachine
+                Registry = Registry.OpenSubKey(Pfad & "\", True)
+                Registry.DeleteValue(Name)
+                Registry.Close()
+            Case "HKCU"
+                Registry = Microsoft.Win32.Registry.CurrentUser
+                Registry = Registry.OpenSubKey(Pfad & "\", True)
+                Registry.DeleteValue(Name)
+                Registry.Close()
+        End Select
+    End Sub
+End Module
