@@ -11,7 +11,7 @@ Partial Public Class Form_Hauptfenster
 
 #Region " Haupt - Verfahren "
 
-    Private Sub Hauptfenster_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Hauptfenster_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' damit das Programm nicht stehen bleibt ;)
         Me.Show()
@@ -208,10 +208,10 @@ Partial Public Class Form_Hauptfenster
         ' --------------------------
 
         Puffer = ""
-        Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "User", False)
+        Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "user", False)
         TXT_User.Text = Puffer
         Puffer = ""
-        Puffer = decrypt("YOUR_CRYPT_KEY", Registry_Wert_lesen("HKCU", "Software\tblogger", "Passwort", False))
+        Puffer = decrypt("ENCRYPTION_KEY_PLACEHOLDER", Registry_Wert_lesen("HKCU", "Software\tblogger", "PASSWORT", False))
         TXT_Password.Text = Puffer
 
 
@@ -242,6 +242,10 @@ Partial Public Class Form_Hauptfenster
         If txt_nummer_c.Text = "0" Then txt_nummer_c.Text = "1"
 
         Puffer = ""
+        Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "NummerStatus", False)
+        chk_Nummer.Checked = (Puffer <> "" AndAlso CBool(Puffer))
+
+        Puffer = ""
         Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "NummerStatusC", False)
         ' An absent NummerStatusC value leaves the box unchecked.
         If Puffer <> "" Then
@@ -253,10 +257,10 @@ Partial Public Class Form_Hauptfenster
         Puffer = ""
         Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "Loghistory", False)
         ' The flag is raised only while the check box is set from the registry, so code that tests
-        ' onLoadSperre can tell this change from a user click. Only the exact lowercase "true"
+        ' onLoadSperre can tell this change from a user click. The stored "True" (any case)
         ' checks the box.
         onLoadSperre = True
-        If Puffer = "true" Then
+        If LCase(Puffer) = "true" Then
             chk_history.Checked = True
         Else
             chk_history.Checked = False

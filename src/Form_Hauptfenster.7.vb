@@ -152,7 +152,7 @@ Partial Public Class Form_Hauptfenster
                         ' The stored name keeps the casing used by the page, not the lowercased
                         ' copy.
                         HTlogDay.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
-                        DatenDatei.WertSchreiben("LOG", "HTlogDay", HTlogDay.Name)
+                        DatenDatei.WertSchreiben("LOG", "HTlogDayName", HTlogDay.Name)
                         If LogLevel.LogTB Then writeLog(LogFile, "neuer Feldname gefunden und gespeichert")
                     Else
                         If LogLevel.LogTB Then writeLog(LogFile, "Tagfeld gefunden und ok")
@@ -165,7 +165,7 @@ Partial Public Class Form_Hauptfenster
                     If elementName <> HTlogMonth.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogMonth.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogMonth.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
-                        DatenDatei.WertSchreiben("LOG", "HTlogMonth", HTlogMonth.Name)
+                        DatenDatei.WertSchreiben("LOG", "HTlogMonthName", HTlogMonth.Name)
                         If LogLevel.LogTB Then writeLog(LogFile, "neuer Feldname gefunden und gespeichert")
                     Else
                         If LogLevel.LogTB Then writeLog(LogFile, "Monatfeld gefunden und ok")
@@ -178,7 +178,7 @@ Partial Public Class Form_Hauptfenster
                     If elementName <> HTlogYear.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogYear.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogYear.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
-                        DatenDatei.WertSchreiben("LOG", "HTlogYear", HTlogYear.Name)
+                        DatenDatei.WertSchreiben("LOG", "HTlogYearName", HTlogYear.Name)
                         If LogLevel.LogTB Then writeLog(LogFile, "neuer Feldname gefunden und gespeichert")
                     Else
                         If LogLevel.LogTB Then writeLog(LogFile, "Jahrfeld gefunden und ok")
@@ -191,7 +191,7 @@ Partial Public Class Form_Hauptfenster
                     If elementName <> HTlogType.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogType.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogType.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
-                        DatenDatei.WertSchreiben("LOG", "HTlogType", HTlogType.Name)
+                        DatenDatei.WertSchreiben("LOG", "HTlogTypeName", HTlogType.Name)
                         If LogLevel.LogTB Then writeLog(LogFile, "neuer Feldname gefunden und gespeichert")
                     Else
                         If LogLevel.LogTB Then writeLog(LogFile, "Logtyp gefunden und ok")
@@ -227,7 +227,7 @@ Partial Public Class Form_Hauptfenster
                     If elementName <> HTlogDate.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogDate.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogDate.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
-                        DatenDatei.WertSchreiben("LOG", "HTlogDate", HTlogDate.Name)
+                        DatenDatei.WertSchreiben("LOG", "HTlogDateName", HTlogDate.Name)
                     End If
                 End If
 
@@ -238,7 +238,7 @@ Partial Public Class Form_Hauptfenster
                     If elementName <> HTlogCode.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogCode.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogCode.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
-                        DatenDatei.WertSchreiben("LOG", "HTlogCode", HTlogCode.Name)
+                        DatenDatei.WertSchreiben("LOG", "HTlogCodeName", HTlogCode.Name)
                     End If
                 End If
 
@@ -249,7 +249,7 @@ Partial Public Class Form_Hauptfenster
                     If elementName <> HTlogEncrypt.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogEncrypt.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogEncrypt.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
-                        DatenDatei.WertSchreiben("LOG", "HTlogEncrypt", HTlogEncrypt.Name)
+                        DatenDatei.WertSchreiben("LOG", "HTlogEncryptName", HTlogEncrypt.Name)
                     End If
                 End If
 
@@ -260,7 +260,7 @@ Partial Public Class Form_Hauptfenster
                     If elementName <> HTlogButton.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogButton.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogButton.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
-                        DatenDatei.WertSchreiben("LOG", "HTlogButton", HTlogButton.Name)
+                        DatenDatei.WertSchreiben("LOG", "HTlogButtonName", HTlogButton.Name)
                     End If
                 End If
 
@@ -271,7 +271,7 @@ Partial Public Class Form_Hauptfenster
                     If elementName <> HTlogButton2.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogButton2.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogButton2.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
-                        DatenDatei.WertSchreiben("LOG", "HTlogButton", HTlogButton2.Name)
+                        DatenDatei.WertSchreiben("LOG", "HTlogButton2Name", HTlogButton2.Name)
                     End If
                 End If
             Next
@@ -304,7 +304,7 @@ Partial Public Class Form_Hauptfenster
                     If elementName <> HTlogText.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogText.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogText.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
-                        DatenDatei.WertSchreiben("LOG", "HTlogText", HTlogText.Name)
+                        DatenDatei.WertSchreiben("LOG", "HTlogTextName", HTlogText.Name)
                         If LogLevel.LogTB Then writeLog(LogFile, "neuer Feldname gefunden und gespeichert")
                     Else
                         If LogLevel.LogTB Then writeLog(LogFile, "Loginfofeld gefunden und ok")

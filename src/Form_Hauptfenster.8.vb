@@ -10,7 +10,7 @@ Partial Public Class Form_Hauptfenster
 
     ''' <summary>
     ''' Checks the log form's select, input and textarea names against the configured Ident
-    ''' substrings. Renamed fields are stored under section LOG of ServerFile, and any count that
+    ''' substrings. Renamed fields are stored under section LOG-GC of ServerFile, and any count that
     ''' differs from the expected one ends the program.
     ''' </summary>
     Private Sub LogFeldCacheAnalyse(ByRef Browser As WebBrowser)
@@ -51,7 +51,7 @@ Partial Public Class Form_Hauptfenster
                         ' The name is taken again from the page in its original case, because
                         ' Element holds the lowercased copy.
                         HTlogCacheType.Name = HtmlElem.GetAttribute("name")    ' neuen Namen holen und in INI schreiben?
-                        inidatei.WertSchreiben("LOG", "HTlogCacheType", HTlogCacheType.Name)
+                        inidatei.WertSchreiben("LOG-GC", "HTlogCacheTypeName", HTlogCacheType.Name)
                         If LogLevel.LogGC Then writeLog(LogFile, "neuer Feldname gefunden und gespeichert")
                     Else
                         If LogLevel.LogGC Then writeLog(LogFile, "Logtypfeld gefunden und ok")
@@ -85,7 +85,7 @@ Partial Public Class Form_Hauptfenster
                     If Element <> HTlogCacheDate.Name.ToLower Then   ' feldnamen geändert   
                         MsgBox(mainLoginError1 & HTlogCacheDate.Name & " -> " & HtmlElem.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogCacheDate.Name = HtmlElem.GetAttribute("name")    ' neuen Namen holen und in INI schreiben?
-                        inidatei.WertSchreiben("LOG", "HTlogCacheDate", HTlogCacheDate.Name)
+                        inidatei.WertSchreiben("LOG-GC", "HTlogCacheDateName", HTlogCacheDate.Name)
                         If LogLevel.LogGC Then writeLog(LogFile, "neuer Feldname gefunden und gespeichert")
                     Else
                         If LogLevel.LogGC Then writeLog(LogFile, "Datumfeld gefunden und ok")
@@ -100,7 +100,7 @@ Partial Public Class Form_Hauptfenster
                     If Element <> HTlogCacheEncrypt.Name.ToLower Then   ' feldnamen geändert
                         MsgBox(mainLoginError1 & HTlogCacheEncrypt.Name & " -> " & HtmlElem.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogCacheEncrypt.Name = HtmlElem.GetAttribute("name")    ' neuen Namen holen und in INI schreiben?
-                        inidatei.WertSchreiben("LOG", "HTlogCacheEncrypt", HTlogCacheEncrypt.Name)
+                        inidatei.WertSchreiben("LOG-GC", "HTlogCacheEncryptName", HTlogCacheEncrypt.Name)
                         If LogLevel.LogGC Then writeLog(LogFile, "neuer Feldname gefunden und gespeichert")
                     Else
                         If LogLevel.LogGC Then writeLog(LogFile, "Encryptfeld gefunden und ok")
@@ -115,7 +115,7 @@ Partial Public Class Form_Hauptfenster
                     If Element <> HTlogCacheButton.Name.ToLower Then   ' feldnamen geändert
                         MsgBox(mainLoginError1 & HTlogCacheButton.Name & " -> " & HtmlElem.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogCacheButton.Name = HtmlElem.GetAttribute("name")    ' neuen Namen holen und in INI schreiben?
-                        inidatei.WertSchreiben("LOG", "HTlogCacheButton", HTlogCacheButton.Name)
+                        inidatei.WertSchreiben("LOG-GC", "HTlogCacheButtonName", HTlogCacheButton.Name)
                         If LogLevel.LogGC Then writeLog(LogFile, "neuer Feldname gefunden und gespeichert")
                     Else
                         If LogLevel.LogGC Then writeLog(LogFile, "Buttonfeld gefunden und ok")
@@ -149,7 +149,7 @@ Partial Public Class Form_Hauptfenster
                     If Element <> HTlogCacheText.Name.ToLower Then   ' feldnamen geändert
                         MsgBox(mainLoginError1 & HTlogCacheText.Name & " -> " & HtmlElem.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogCacheText.Name = HtmlElem.GetAttribute("name")    ' neuen Namen holen und in INI schreiben?
-                        inidatei.WertSchreiben("LOG", "HTlogCacheText", HTlogCacheText.Name)
+                        inidatei.WertSchreiben("LOG-GC", "HTlogCacheTextName", HTlogCacheText.Name)
                         If LogLevel.LogGC Then writeLog(LogFile, "neuer Feldname gefunden und gespeichert")
                     Else
                         If LogLevel.LogGC Then writeLog(LogFile, "Textareafeld gefunden und ok")
@@ -281,7 +281,7 @@ Partial Public Class Form_Hauptfenster
 
     ' Beim Schließen des Formulares wird noch einmal gefragt, ob wirklich beendet werden soll, 
     ' damit der Benutzer nicht aus versehen auf das "x" klickt und dann Alles weg ist
-    Private Sub Hauptfenster_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Hauptfenster_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing is cancelled on both answers. On Yes the actual shutdown is left to Ende, so
         ' this handler never lets the form close by itself.
         answer = MsgBox(mainExit, MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Info")
@@ -420,7 +420,7 @@ Partial Public Class Form_Hauptfenster
 #End Region
 
 #Region "GC"
-    Private Sub Nummer_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Nummer_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Nummer.ValueChanged
         Registry_Wert_schreiben("HKCU", "Software\tblogger", "Delay", Nummer.Value)
     End Sub
 

@@ -322,6 +322,40 @@ Partial Public Class Form_Hauptfenster
         End Select
     End Function
 
+    ''' <summary>
+    ''' Schreibt ein Datum im Datumsformat der Webseite (webDateFormat, ein .NET-Datumsformat).
+    ''' </summary>
+    Private Function setHTdate(ByVal Datum As Date, ByVal Format As String) As String
+        Return Datum.ToString(Format, System.Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>
+    ''' Liest ein Datum, das die Webseite in webDateFormat schreibt; Monatsnamen über monthToZahl.
+    ''' dateDeutsch ist dd.MM.yyyy, dateSort yyyyMMdd. Passt der Text nicht, bleiben beide leer.
+    ''' </summary>
+    Private Function getHTdate(ByVal Text As String) As datumFormat
+        Dim Ergebnis As New datumFormat
+        Dim Muster As String = "^"
+        For Each Teil As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(webDateFormat, "d+|M+|y+|.")
+            Select Case Teil.Value.Substring(0, 1)
+                Case "d" : Muster &= "(?<d>\d{1,2})"
+                Case "M" : Muster &= If(Teil.Length > 2, "(?<M>[^\W\d_]+)", "(?<M>\d{1,2})")
+                Case "y" : Muster &= If(Teil.Length > 2, "(?<y>\d{4})", "(?<y>\d{2})")
+                Case Else : Muster &= System.Text.RegularExpressions.Regex.Escape(Teil.Value)
+            End Select
+        Next
+        Dim Treffer As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(Text, Muster & "$")
+        If Not Treffer.Success Then Return Ergebnis
+        Dim Tag As String = Treffer.Groups("d").Value.PadLeft(2, "0"c)
+        Dim Monat As String = Treffer.Groups("M").Value
+        If Monat.Length > 2 Then Monat = monthToZahl(Monat.Substring(0, 3)) Else Monat = Monat.PadLeft(2, "0"c)
+        Dim Jahr As String = Treffer.Groups("y").Value
+        If Jahr.Length = 2 Then Jahr = "20" & Jahr
+        Ergebnis.dateDeutsch = Tag & "." & Monat & "." & Jahr
+        Ergebnis.dateSort = Jahr & Monat & Tag
+        Return Ergebnis
+    End Function
+
 
     Private Function Feld_ausfuellen(ByRef Browser As WebBrowser, fnButton As webButton, fnWert As String, Optional ByVal fnMultiline As Boolean = False, Optional fnLogOrt As String = "") As Boolean
         Dim buttons As HtmlElementCollection

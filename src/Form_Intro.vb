@@ -434,6 +434,10 @@ Public NotInheritable Class Form_Intro
     cmd_weiter.Visible = True
   End Sub
 
+  Private Sub cmd_weiter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd_weiter.Click
+    Hauptfenster_laden()
+  End Sub
+
   Private Sub TextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Hinweis.LostFocus
     If Timer1.Enabled = True Then
       Hauptfenster_laden()

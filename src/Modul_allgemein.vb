@@ -42,4 +42,27 @@ Module Modul_allgemein
         End Try
 
     End Function
+
+    ''' <summary>
+    ''' Verschlüsselt ein Passwort für die Registry (TripleDES, Schlüssel aus dem MD5 von Schluessel,
+    ''' Base64). Ein leerer Text bleibt leer.
+    ''' </summary>
+    Public Function encrypt(ByVal Schluessel As String, ByVal Text As String) As String
+        If Text = "" Then Return ""
+        Dim Bytes As Byte() = System.Text.Encoding.UTF8.GetBytes(Text)
+        Return Convert.ToBase64String(Verschluesseler(Schluessel).CreateEncryptor.TransformFinalBlock(Bytes, 0, Bytes.Length))
+    End Function
+
+    Public Function decrypt(ByVal Schluessel As String, ByVal Text As String) As String
+        If Text = "" Then Return ""
+        Dim Bytes As Byte() = Convert.FromBase64String(Text)
+        Return System.Text.Encoding.UTF8.GetString(Verschluesseler(Schluessel).CreateDecryptor.TransformFinalBlock(Bytes, 0, Bytes.Length))
+    End Function
+
+    Private Function Verschluesseler(ByVal Schluessel As String) As System.Security.Cryptography.TripleDES
+        Dim des As System.Security.Cryptography.TripleDES = System.Security.Cryptography.TripleDES.Create
+        des.Key = System.Security.Cryptography.MD5.Create.ComputeHash(System.Text.Encoding.UTF8.GetBytes(Schluessel))
+        des.Mode = System.Security.Cryptography.CipherMode.ECB
+        Return des
+    End Function
 End Module

@@ -71,3 +71,14 @@ Module Modul_webRequest
     End Function
 
 End Module
+
+''' <summary>
+''' Sendet Formulardaten per POST (über requestHTML2) und gibt die Antwort zurück.
+''' </summary>
+Public Class Http
+
+    Public Function GetResponse(ByVal URL As String, ByVal PostData As String) As String
+        Return requestHTML2(URL, PostData)
+    End Function
+
+End Class
