@@ -1,0 +1,71 @@
+Imports System.Reflection
+
+''' <summary>
+''' Test runner: runs every Public Sub of the test modules on one STA thread with a message loop,
+''' answers the program's message boxes from a queue and prints "N passed, N failed".
+''' </summary>
+Module Harness
+
+    ''' <summary>Texts of the message boxes the program showed, in order.</summary>
+    Public Shown As New List(Of String)
+    ''' <summary>Answers for the next message boxes; OK when empty.</summary>
+    Public Answers As New Queue(Of DialogResult)
+
+    Private WithEvents Pump As New Timer With {.Interval = 100}
+
+    Function Main(args As String()) As Integer
+        Dim passed, failed As Integer
+        Dim t As New Threading.Thread(
+            Sub()
+                Pump.Start()
+                For Each m In GetType(Harness).Assembly.GetTypes().Where(Function(x) x.Name.EndsWith("Tests")).SelectMany(Function(x) x.GetMethods(BindingFlags.Public Or BindingFlags.Static).Where(Function(y) y.DeclaringType Is x))
+                    If args.Length > 0 AndAlso Not m.Name.Contains(args(0)) Then Continue For
+                    Shown.Clear() : Answers.Clear()
+                    Try
+                        m.Invoke(Nothing, Nothing)
+                        passed += 1
+                        Console.WriteLine("PASS " & m.DeclaringType.Name & "." & m.Name)
+                    Catch ex As Exception
+                        failed += 1
+                        Console.WriteLine("FAIL " & m.DeclaringType.Name & "." & m.Name & ": " & If(ex.InnerException, ex).ToString)
+                    End Try
+                Next
+            End Sub)
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.Start() : t.Join()
+        Console.WriteLine(passed & " passed, " & failed & " failed")
+        Return If(failed = 0, 0, 1)
+    End Function
+
+    Private Sub Pump_Tick(sender As Object, e As EventArgs) Handles Pump.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType.Name = "MessageBoxForm" AndAlso f.Visible Then
+                Dim text = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Shown.Add(CStr(text.GetValue(f)))
+                f.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.OK)
+            End If
+        Next
+    End Sub
+
+    Public Sub Check(condition As Boolean, what As String)
+        If Not condition Then Throw New Exception("expected: " & what)
+    End Sub
+
+    Public Sub Same(expected As Object, actual As Object, Optional what As String = "")
+        If Not Equals(expected, actual) Then Throw New Exception(what & " expected <" & CStr(expected) & "> but was <" & CStr(actual) & ">")
+    End Sub
+
+    ''' <summary>Pumps messages until the condition holds or the time runs out.</summary>
+    Public Sub WaitFor(condition As Func(Of Boolean), what As String, Optional seconds As Integer = 20)
+        Dim until = Now.AddSeconds(seconds)
+        Do Until condition()
+            If Now > until Then Throw New Exception("timed out waiting for " & what)
+            Application.DoEvents() : Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    Public Function CallPrivate(target As Object, name As String, ParamArray args As Object()) As Object
+        Return target.GetType.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
+    End Function
+
+End Module

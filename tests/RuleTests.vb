@@ -1,0 +1,44 @@
+Imports System.Runtime.Serialization
+
+''' <summary>Rules the jobs rest on: the INI file, the stored password, the site's dates.</summary>
+Public Module RuleTests
+
+    Public Sub IniReadsCaseInsensitiveWithDefaultsAndWritesBack()
+        Dim path = IO.Path.GetTempFileName()
+        File.WriteAllText(path, "[Version]" & vbLf & "version = 7" & vbLf & "[LOG]" & vbLf & "HTlogTypName=""a b""" & vbLf)
+        Dim ini As New Modul_INI_Datei.INIDatei With {.Pfad = path}
+        Same("7", ini.WertLesen("VERSION", "Version"))
+        Same("a b", ini.WertLesen("log", "htlogtypname", "", 1024))
+        Same("x", ini.WertLesen("LOG", "fehlt", "x", 1024))
+        Same("a", ini.WertLesen("LOG", "HTlogTypName", "", 2))
+        ini.WertSchreiben("log", "HTlogTypName", "neu")
+        ini.WertSchreiben("LOG-GC", "HTlogCacheTypeName", "gc")
+        Same("neu", ini.WertLesen("LOG", "HTlogTypName"))
+        Same("gc", ini.WertLesen("LOG-GC", "HTlogCacheTypeName"))
+        Same("7", ini.WertLesen("Version", "version"))
+        Same("", New Modul_INI_Datei.INIDatei With {.Pfad = path & ".fehlt"}.WertLesen("a", "b"))
+    End Sub
+
+    Public Sub PasswordRoundTripAndEmptyValue()
+        Dim stored = encrypt("ENCRYPTION_KEY_PLACEHOLDER", "geheim äö")
+        Check(stored <> "geheim äö" AndAlso stored <> "", "the password is not kept in plain text")
+        Same("geheim äö", decrypt("ENCRYPTION_KEY_PLACEHOLDER", stored))
+        Same("", decrypt("<PROXY_PASSWORD_KEY>", ""))
+    End Sub
+
+    Public Sub SiteDatesInEveryOfferedFormat()
+        Dim form = FormatterServices.GetUninitializedObject(GetType(Form_Hauptfenster))
+        Dim day As New Date(2025, 3, 7)
+        For Each dateFormat In {"dd.MM.yyyy", "MM/dd/yyyy", "yyyy-MM-dd", "d/M/yyyy", "dd/MMM/yyyy", "MMM d, yyyy"}
+            webDateFormat = dateFormat
+            Dim text = CStr(CallPrivate(form, "setHTdate", day, dateFormat))
+            Dim read = CType(CallPrivate(form, "getHTdate", text), datumFormat)
+            Same("07.03.2025", read.dateDeutsch, dateFormat)
+            Same("20250307", read.dateSort, dateFormat)
+        Next
+        webDateFormat = "dd/MMM/yyyy"
+        Same("01.10.2024", CType(CallPrivate(form, "getHTdate", "01/Okt/2024"), datumFormat).dateDeutsch, "German month name")
+        Same(Nothing, CType(CallPrivate(form, "getHTdate", "kein Datum"), datumFormat).dateDeutsch, "text that is no date")
+    End Sub
+
+End Module
