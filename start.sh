@@ -14,7 +14,7 @@ if [ -z "$DISPLAY" ]; then exec xvfb-run -a -s "-screen 0 1280x1024x24" bash "$0
 
 projects="src/TBLogger.vbproj stubs/engine/mono-webkit.vbproj stubs/server/StubServer.vbproj stubs/update/Update.vbproj"
 [ "$1" = test ] && projects="$projects tests/TBLogger.Tests.vbproj"
-for p in $projects; do dotnet build -nologo -v q -clp:ErrorsOnly "$p"; done
+for p in $projects; do dotnet build -nologo -v q "-clp:NoSummary;ErrorsOnly" "$p"; done
 
 export STUB_PORT=${STUB_PORT:-8631}
 export STUB_STATE=${STUB_STATE:-$ROOT/.run/state}

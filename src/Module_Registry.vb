@@ -86,7 +86,9 @@ Module Module_Registry
     ' schreiben
     Public Sub Registry_Wert_schreiben(ByVal Stamm As String, ByVal Pfad As String, ByVal Name As String, ByVal Wert As String)
         ' A String value is stored as REG_SZ, created if absent and overwritten otherwise. Writing
-        ' under HKLM needs administrator rights; errors reach the caller.
+        ' under HKLM needs administrator rights; errors reach the caller. Flush writes it through at
+        ' once: Mono's registry keeps a closed key's change in memory for seconds, and the next open
+        ' reads the file without it.
         Dim Registry As RegistryKey
 
         Select Case Stamm     ' Welcher Stammverzeichnis
@@ -94,11 +96,13 @@ Module Module_Registry
                 Registry = Microsoft.Win32.Registry.LocalMachine
                 Registry = Registry.OpenSubKey(Pfad & "\", True)
                 Registry.SetValue(Name, Wert)
+                Registry.Flush()
                 Registry.Close()
             Case "HKCU"
                 Registry = Microsoft.Win32.Registry.CurrentUser
                 Registry = Registry.OpenSubKey(Pfad & "\", True)
                 Registry.SetValue(Name, Wert)
+                Registry.Flush()
                 Registry.Close()
         End Select
     End Sub
@@ -113,11 +117,13 @@ Module Module_Registry
                 Registry = Microsoft.Win32.Registry.LocalMachine
                 Registry = Registry.OpenSubKey(Pfad & "\", True)
                 Registry.DeleteValue(Name)
+                Registry.Flush()
                 Registry.Close()
             Case "HKCU"
                 Registry = Microsoft.Win32.Registry.CurrentUser
                 Registry = Registry.OpenSubKey(Pfad & "\", True)
                 Registry.DeleteValue(Name)
+                Registry.Flush()
                 Registry.Close()
         End Select
     End Sub

@@ -8,19 +8,20 @@ Module Harness
 
     ''' <summary>Texts of the message boxes the program showed, in order.</summary>
     Public Shown As New List(Of String)
-    ''' <summary>Answers for the next message boxes; OK when empty.</summary>
-    Public Answers As New Queue(Of DialogResult)
+    ''' <summary>The answer to a message box with this text; OK unless a test says otherwise.</summary>
+    Public Answer As Func(Of String, DialogResult)
 
-    Private WithEvents Pump As New Timer With {.Interval = 100}
+    Private WithEvents Pump As Timer
 
     Function Main(args As String()) As Integer
         Dim passed, failed As Integer
         Dim t As New Threading.Thread(
             Sub()
+                Pump = New Timer With {.Interval = 100}
                 Pump.Start()
                 For Each m In GetType(Harness).Assembly.GetTypes().Where(Function(x) x.Name.EndsWith("Tests")).SelectMany(Function(x) x.GetMethods(BindingFlags.Public Or BindingFlags.Static).Where(Function(y) y.DeclaringType Is x))
-                    If args.Length > 0 AndAlso Not m.Name.Contains(args(0)) Then Continue For
-                    Shown.Clear() : Answers.Clear()
+                    If args.Length > 0 AndAlso Not (m.DeclaringType.Name & "." & m.Name).Contains(args(0)) Then Continue For
+                    Shown.Clear() : Answer = Function(text) DialogResult.OK
                     Try
                         m.Invoke(Nothing, Nothing)
                         passed += 1
@@ -34,7 +35,10 @@ Module Harness
         t.SetApartmentState(Threading.ApartmentState.STA)
         t.Start() : t.Join()
         Console.WriteLine(passed & " passed, " & failed & " failed")
-        Return If(failed = 0, 0, 1)
+        Console.Out.Flush()
+        ' Leave without the finalizers: Mono's WinForms throws from some of them at shutdown.
+        _exit(If(failed = 0, 0, 1))
+        Return 1
     End Function
 
     Private Sub Pump_Tick(sender As Object, e As EventArgs) Handles Pump.Tick
@@ -42,13 +46,17 @@ Module Harness
             If f.GetType.Name = "MessageBoxForm" AndAlso f.Visible Then
                 Dim text = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Shown.Add(CStr(text.GetValue(f)))
-                f.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.OK)
+                f.DialogResult = Answer(Shown.Last)
             End If
         Next
     End Sub
 
+    <Runtime.InteropServices.DllImport("libc")>
+    Private Sub _exit(code As Integer)
+    End Sub
+
     Public Sub Check(condition As Boolean, what As String)
-        If Not condition Then Throw New Exception("expected: " & what)
+        If Not condition Then Throw New Exception("expected: " & what & " (messages: " & String.Join(" | ", Shown) & ")")
     End Sub
 
     Public Sub Same(expected As Object, actual As Object, Optional what As String = "")
