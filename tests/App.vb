@@ -35,6 +35,8 @@ Module App
         lb_item_black.Items.Clear()
         Registry_Zweig_anlegen("HKCU", "Software", "tblogger")
         Registry_Wert_schreiben("HKCU", "Software\tblogger", "PPday", CStr(Now.Day))
+        ' The feedback goes once per installation (the sign-in test clears this).
+        Registry_Wert_schreiben("HKCU", "Software\tblogger", "FB", "schon gesendet")
     End Sub
 
     ''' <summary>The version.ini that the update stand-in serves: the current version plus these lines.</summary>

@@ -11,6 +11,11 @@ Module Harness
     ''' <summary>The answer to a message box with this text; OK unless a test says otherwise.</summary>
     Public Answer As Func(Of String, DialogResult)
 
+    ''' <summary>The button a test presses in the program's own question dialogs (Form_Entscheidung...).</summary>
+    Public Decide As Func(Of Form, String)
+    ''' <summary>The file a file dialog is given; Nothing cancels it.</summary>
+    Public FileAnswer As String
+
     Private WithEvents Pump As Timer
 
     Function Main(args As String()) As Integer
@@ -21,7 +26,7 @@ Module Harness
                 Pump.Start()
                 For Each m In GetType(Harness).Assembly.GetTypes().Where(Function(x) x.Name.EndsWith("Tests")).SelectMany(Function(x) x.GetMethods(BindingFlags.Public Or BindingFlags.Static).Where(Function(y) y.DeclaringType Is x))
                     If args.Length > 0 AndAlso Not (m.DeclaringType.Name & "." & m.Name).Contains(args(0)) Then Continue For
-                    Shown.Clear() : Answer = Function(text) DialogResult.OK
+                    Shown.Clear() : Answer = Function(text) DialogResult.OK : Decide = Function(f) "btn_Ja" : FileAnswer = Nothing
                     Try
                         m.Invoke(Nothing, Nothing)
                         passed += 1
@@ -47,6 +52,18 @@ Module Harness
                 Dim text = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Shown.Add(CStr(text.GetValue(f)))
                 f.DialogResult = Answer(Shown.Last)
+            ElseIf f.Name.StartsWith("Form_Entscheidung") AndAlso f.Visible AndAlso f.Modal Then
+                Shown.Add(f.Name & ": " & f.Controls("txt_result").Text)
+                DirectCast(f.Controls.Find(Decide(f), True)(0), Button).PerformClick()
+            ElseIf f.GetType.Name = "DialogForm" AndAlso f.Visible Then
+                Dim owner = f.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+                Shown.Add("file dialog")
+                If FileAnswer Is Nothing Then
+                    f.DialogResult = DialogResult.Cancel
+                Else
+                    DirectCast(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner), ComboBox).Text = FileAnswer
+                    GetType(FileDialog).GetMethod("OnClickOpenSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(owner, {Nothing, EventArgs.Empty})
+                End If
             End If
         Next
     End Sub
