@@ -17,6 +17,7 @@ projects="src/TBLogger.vbproj stubs/engine/mono-webkit.vbproj stubs/server/StubS
 for p in $projects; do dotnet build -nologo -v q "-clp:NoSummary;ErrorsOnly" "$p"; done
 
 export STUB_PORT=${STUB_PORT:-8631}
+[ "$1" = test ] && export STUB_STATE=${STUB_STATE:-$(mktemp -d)}
 export STUB_STATE=${STUB_STATE:-$ROOT/.run/state}
 export appdata=${TB_APPDATA:-$ROOT/.run/appdata}
 mkdir -p "$STUB_STATE" "$appdata" ~/.mono/registry/CurrentUser/software

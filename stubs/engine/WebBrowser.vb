@@ -96,6 +96,24 @@ Namespace Mono.WebKit
             Load(url, Nothing, Nothing)
         End Sub
 
+        ' Mono's WebBrowser.Refresh, which Mono calls whenever a modal dialog enables or disables the
+        ' window, forgets the document and asks for a reload: the page is handed back as it stands,
+        ' with what the program filled in.
+        Public Sub Reload() Implements INavigation.Reload
+            If Current Is Nothing Then Exit Sub
+            RaiseEvent LoadStarted(Me, New MWB.LoadStartedEventArgs(Current.Url, ""))
+            Finish()
+        End Sub
+        Public Sub Reload(opt As MWB.ReloadOption) Implements INavigation.Reload
+            Reload()
+        End Sub
+
+        Private Sub Finish()
+            RaiseEvent LoadCommited(Me, New MWB.LoadCommitedEventArgs(Current.Url))
+            RaiseEvent ProgressChanged(Me, New MWB.ProgressChangedEventArgs(100, 100))
+            RaiseEvent LoadFinished(Me, New MWB.LoadFinishedEventArgs(Current.Url))
+        End Sub
+
         Friend Sub Load(url As String, method As String, body As String)
             If Current IsNot Nothing AndAlso Not url.Contains(":") Then url = New Uri(New Uri(Current.Url), url).ToString
             RaiseEvent LoadStarted(Me, New MWB.LoadStartedEventArgs(url, ""))
@@ -132,9 +150,7 @@ Namespace Mono.WebKit
             Dim doc As New HAP.HtmlDocument
             doc.LoadHtml(html)
             Current = New Node(Me, doc.DocumentNode, Nothing, final)
-            RaiseEvent LoadCommited(Me, New MWB.LoadCommitedEventArgs(final))
-            RaiseEvent ProgressChanged(Me, New MWB.ProgressChangedEventArgs(100, 100))
-            RaiseEvent LoadFinished(Me, New MWB.LoadFinishedEventArgs(final))
+            Finish()
         End Sub
 
         Private Sub SaveCookies()
@@ -190,8 +206,6 @@ Namespace Mono.WebKit
             Go(url)
         End Sub
         Public Sub Home() Implements INavigation.Home : End Sub
-        Public Sub Reload() Implements INavigation.Reload : End Sub
-        Public Sub Reload(opt As MWB.ReloadOption) Implements INavigation.Reload : End Sub
         Public Sub [Stop]() Implements INavigation.Stop : End Sub
         Public ReadOnly Property CanGoBack As Boolean Implements INavigation.CanGoBack
         Public ReadOnly Property CanGoForward As Boolean Implements INavigation.CanGoForward
