@@ -62,7 +62,7 @@ Public Class Form_Blacklist
     Private Sub cmd_add_Click(ByVal sender As System.Object, _
                                  ByVal e As System.EventArgs) Handles cmd_add.Click
 
-        txt_Code.Text = UCase(Trim(txt_Code.Text))
+        txt_Code.Text = LCase(Trim(txt_Code.Text))
 
         'Erhalten Sie 5 oder 6 Zeichen?
         If Len(txt_Code.Text) < 5 Or Len(txt_Code.Text) > 6 Then

@@ -411,7 +411,7 @@ Partial Public Class Form_Hauptfenster
 #End Region
 
 #Region "MenuStrip"
-    Private Sub ListeBearbeitenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Mnu_Black_bearbeiten.Click
+    Private Sub ListeBearbeitenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Mnu_Black_bearbeiten.Click, Mnu_Black_bearbeiten_C.Click
         ' The main form is only hidden, not closed, so its state remains when the blacklist form
         ' is shown.
         Me.Hide()

@@ -84,7 +84,7 @@ Module App
     ''' <summary>A page of the site stand-in, read as a browser of its own (no session).</summary>
     Public Function SitePage(path As String) As String
         Using client As New Net.WebClient
-            Return client.DownloadString("http://www.geocaching.example" & path)
+            Return Net.WebUtility.HtmlDecode(client.DownloadString("http://www.geocaching.example" & path)).Replace(vbCr, "")
         End Using
     End Function
 

@@ -16,6 +16,9 @@ Module Harness
     ''' <summary>The file a file dialog is given; Nothing cancels it.</summary>
     Public FileAnswer As String
 
+    ''' <summary>What a test does between two steps of the program (a user's click during a run).</summary>
+    Public OnPump As Action
+
     Private WithEvents Pump As Timer
 
     Function Main(args As String()) As Integer
@@ -26,7 +29,7 @@ Module Harness
                 Pump.Start()
                 For Each m In GetType(Harness).Assembly.GetTypes().Where(Function(x) x.Name.EndsWith("Tests")).SelectMany(Function(x) x.GetMethods(BindingFlags.Public Or BindingFlags.Static).Where(Function(y) y.DeclaringType Is x))
                     If args.Length > 0 AndAlso Not (m.DeclaringType.Name & "." & m.Name).Contains(args(0)) Then Continue For
-                    Shown.Clear() : Answer = Function(text) DialogResult.OK : Decide = Function(f) "btn_Ja" : FileAnswer = Nothing
+                    Shown.Clear() : Answer = Function(text) DialogResult.OK : Decide = Function(f) "btn_Ja" : FileAnswer = Nothing : OnPump = Nothing
                     Try
                         m.Invoke(Nothing, Nothing)
                         passed += 1
@@ -47,6 +50,7 @@ Module Harness
     End Function
 
     Private Sub Pump_Tick(sender As Object, e As EventArgs) Handles Pump.Tick
+        If OnPump IsNot Nothing Then OnPump()
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.GetType.Name = "MessageBoxForm" AndAlso f.Visible Then
                 Dim text = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)

@@ -131,7 +131,7 @@ Module Site
                     message = Check(form, acct, offered)
                     If message = "" AndAlso Not String.Equals(form(Field & "tbCode"), tbw.Code, StringComparison.OrdinalIgnoreCase) Then message = "Der Tracking Code ist falsch."
                     If message = "" Then
-                        Change("log", Guid.NewGuid.ToString, tbw.Id, user, form(Field & "ddLogType"), ParseDay(form, acct).Ticks.ToString, form(Field & "uxLogInfo"), "")
+                        Change("log", Guid.NewGuid.ToString, tbw.Id, user, form(Field & "ddLogType"), ParseDay(form, acct).Ticks.ToString, LogText(form), "")
                         Return Page(user, "<p>Ihr Log für " & Enc(tbw.Name) & " wurde gespeichert.</p>")
                     End If
                 End If
@@ -144,7 +144,7 @@ Module Site
                     message = Check(form, acct, CacheTypes.Keys.ToArray)
                     If message = "" Then
                         Dim day = ParseDay(form, acct)
-                        Change("log", Guid.NewGuid.ToString, code, user, form(Field & "ddLogType"), day.Ticks.ToString, form(Field & "uxLogInfo"), "")
+                        Change("log", Guid.NewGuid.ToString, code, user, form(Field & "ddLogType"), day.Ticks.ToString, LogText(form), "")
                         For Each key In form.AllKeys.Where(Function(k) k IsNot Nothing AndAlso k.EndsWith("$ddlAction") AndAlso form(k).EndsWith("_Visited"))
                             Dim tbv = Trackables.FirstOrDefault(Function(t) t.Id = form(key).Replace("_Visited", "") And t.Holder = user)
                             If tbv IsNot Nothing Then Change("log", Guid.NewGuid.ToString, tbv.Id, user, "75", day.Ticks.ToString, "", code)
@@ -172,6 +172,10 @@ Module Site
         Dim day As Date
         If Not Date.TryParseExact(form(Field & "uxDateVisited"), acct.DateFormat, CultureInfo.InvariantCulture, DateTimeStyles.None, day) OrElse day > Now Then Return "Das Datum ist ungültig."
         Return ""
+    End Function
+
+    Private Function LogText(form As Specialized.NameValueCollection) As String
+        Return form(Field & "uxLogInfo") & If(form(Field & "chkEncrypt") <> "", " [verschlüsselt]", "")
     End Function
 
     Private Function ParseDay(form As Specialized.NameValueCollection, acct As Account) As Date
