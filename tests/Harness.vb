@@ -21,12 +21,23 @@ Module Harness
 
     Private WithEvents Pump As Timer
 
+    ''' <summary>Set in a child process (--child Scenario): its message boxes are printed as they come.</summary>
+    Private Child As Boolean
+
     Function Main(args As String()) As Integer
         Dim passed, failed As Integer
         Dim t As New Threading.Thread(
             Sub()
                 Pump = New Timer With {.Interval = 100}
                 Pump.Start()
+                If args.Length = 2 AndAlso args(0) = "--child" Then
+                    ' A scenario that ends in the program's End: the parent test reads what it left.
+                    Child = True : App.Data = Environment.GetEnvironmentVariable("appdata")
+                    Answer = Function(text) DialogResult.Yes
+                    GetType(Scenarios).GetMethod(args(1)).Invoke(Nothing, Nothing)
+                    Console.WriteLine("RETURNED")
+                    Return
+                End If
                 For Each m In GetType(Harness).Assembly.GetTypes().Where(Function(x) x.Name.EndsWith("Tests")).SelectMany(Function(x) x.GetMethods(BindingFlags.Public Or BindingFlags.Static).Where(Function(y) y.DeclaringType Is x))
                     If args.Length > 0 AndAlso Not (m.DeclaringType.Name & "." & m.Name).Contains(args(0)) Then Continue For
                     Shown.Clear() : Answer = Function(text) DialogResult.OK : Decide = Function(f) "btn_Ja" : FileAnswer = Nothing : OnPump = Nothing
@@ -55,6 +66,7 @@ Module Harness
             If f.GetType.Name = "MessageBoxForm" AndAlso f.Visible Then
                 Dim text = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Shown.Add(CStr(text.GetValue(f)))
+                If Child Then Console.WriteLine("SHOWN " & Shown.Last.Replace(vbCrLf, " ").Replace(vbLf, " "))
                 f.DialogResult = Answer(Shown.Last)
             ElseIf f.Name.StartsWith("Form_Entscheidung") AndAlso f.Visible AndAlso f.Modal Then
                 Shown.Add(f.Name & ": " & f.Controls("txt_result").Text)
@@ -71,6 +83,22 @@ Module Harness
             End If
         Next
     End Sub
+
+    ''' <summary>Runs a scenario in a process of its own; gives what it printed.</summary>
+    Public Function RunChild(scenario As String) As List(Of String)
+        Dim start As New ProcessStartInfo("mono", """" & Assembly.GetExecutingAssembly.Location & """ --child " & scenario) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim lines As New List(Of String)
+        Using p = Process.Start(start)
+            ' Read until the child ends, not until its output closes: a program it starts keeps that open.
+            AddHandler p.OutputDataReceived, Sub(o, e) If e.Data IsNot Nothing Then SyncLock lines : lines.Add(e.Data) : End SyncLock
+            p.BeginOutputReadLine()
+            If Not p.WaitForExit(120000) Then p.Kill()
+            Threading.Thread.Sleep(200)
+        End Using
+        SyncLock lines
+            Return lines.ToList
+        End SyncLock
+    End Function
 
     <Runtime.InteropServices.DllImport("libc")>
     Private Sub _exit(code As Integer)
