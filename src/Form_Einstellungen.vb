@@ -169,7 +169,8 @@ Public Class Form_Einstellungen
     ''' logging flags. Values are stored as "True" or "False".
     ''' </summary>
     Private Sub saveSettingsToReg()
-        If activateSperre = True Then
+        ' Form_Intro sets two boxes while this form is hidden; only the user's changes are saved.
+        If activateSperre = True Or Not Me.Visible Then
             Exit Sub
         End If
 

@@ -229,6 +229,8 @@ Partial Public Class Form_Hauptfenster
         If Wert < Nummer.Minimum Then Wert = CInt(Nummer.Minimum)
         If Wert > Nummer.Maximum Then Wert = CInt(Nummer.Maximum)
         Nummer.Value = Wert
+        ' Joined only now: the designer's initial value would otherwise overwrite the stored delay.
+        AddHandler Nummer.ValueChanged, AddressOf Nummer_ValueChanged
 
         Puffer = ""
         Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "Nummer", False)

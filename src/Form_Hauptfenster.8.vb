@@ -420,7 +420,7 @@ Partial Public Class Form_Hauptfenster
 #End Region
 
 #Region "GC"
-    Private Sub Nummer_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Nummer.ValueChanged
+    Private Sub Nummer_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Registry_Wert_schreiben("HKCU", "Software\tblogger", "Delay", Nummer.Value)
     End Sub
 

@@ -57,6 +57,7 @@ Module App
         Forms.Form_Hauptfenster = Nothing : Forms.Form_Intro = Nothing : Forms.Form_Blacklist = Nothing
         Forms.Form_Einstellungen = Nothing : Forms.Form_BatchResult = Nothing : Forms.Form_Anleitung = Nothing
         Forms.Form_About = Nothing : Forms.Form_Entscheidung = Nothing : Forms.Form_Entscheidung_GC_Archiv = Nothing
+        LogLevel = New LogLevelStructure
         IsLogon = False : HistoryRead = False : History = Nothing : language = "GER" : webDateFormat = ""
         Batch = False : BatchC = False : chk_LoadBrowserSperre = False : browserZoomEnable = False
         lv_item_url.Items.Clear() : lv_item_url.Columns.Clear() : dupeCheck.Items.Clear()
@@ -67,6 +68,15 @@ Module App
         Forms.Form_Intro.Show()
         WaitFor(Function() Forms.m_Form_Hauptfenster IsNot Nothing AndAlso Forms.Form_Hauptfenster.Visible AndAlso Forms.Form_Hauptfenster.Status.Text = mainStatus3, "the main window", 60)
         Return Forms.Form_Hauptfenster
+    End Function
+
+    ''' <summary>A fresh start, signed in.</summary>
+    Public Function SignedIn(Optional user As String = "anna", Optional password As String = "geheim") As Form_Hauptfenster
+        Fresh()
+        Dim main = Start()
+        SignIn(main, user, password)
+        Check(IsLogon, "signed in")
+        Return main
     End Function
 
     ''' <summary>Signs in through the program's own Login button.</summary>

@@ -9,9 +9,7 @@ Public Module CacheTests
     End Sub
 
     Public Sub EachLogTypeIsSentWithVisitEncryptAndCounter()
-        App.Fresh()
-        Dim main = App.Start()
-        App.SignIn(main)
+        Dim main = App.SignedIn()
         main.tab_controll_TB_C.SelectedTab = main.GC
         main.chk_Nummer_c.Checked = True : main.txt_nummer_c.Text = "5" : main.CHK_Encrypt_c.Checked = True
         main.txt_gc_visit.Text = "TB3E5F7"
@@ -31,9 +29,7 @@ Public Module CacheTests
     End Sub
 
     Public Sub ArchivedUnknownDebugAndMissingVisitAreHandled()
-        App.Fresh()
-        Dim main = App.Start()
-        App.SignIn(main)
+        Dim main = App.SignedIn()
         main.tab_controll_TB_C.SelectedTab = main.GC
         Decide = Function(f) "btn_Nein"
         Send(main, main.opt_action_c3, "GC3GHI", "Archiviert nein")

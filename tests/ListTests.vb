@@ -2,9 +2,7 @@
 Public Module ListTests
 
     Public Sub TrackableListIsEditedSavedLoadedAndRunAsBatch()
-        App.Fresh()
-        Dim main = App.Start()
-        App.SignIn(main)
+        Dim main = App.SignedIn()
         For Each entry In {"K7P2QX", "M4R8TZ;XX99XX", "ab", "Z9Y8X7,L0CK3D", "k7p2qx", "Q2W3E4|Hallo#Welt"}
             main.TBname.Text = entry
             main.cmd_add_2_liste.PerformClick()
@@ -34,9 +32,7 @@ Public Module ListTests
     End Sub
 
     Public Sub BatchStopsOnAbort()
-        App.Fresh()
-        Dim main = App.Start()
-        App.SignIn(main)
+        Dim main = App.SignedIn()
         main.CHK_Debug.Checked = True
         For Each c In {"K7P2QX", "M4R8TZ", "H5J6K7"}
             main.TBname.Text = c : main.cmd_add_2_liste.PerformClick()
@@ -49,9 +45,7 @@ Public Module ListTests
     End Sub
 
     Public Sub CacheListIsEditedSavedLoadedAndRunAsBatch()
-        App.Fresh()
-        Dim main = App.Start()
-        App.SignIn(main)
+        Dim main = App.SignedIn()
         main.tab_controll_TB_C.SelectedTab = main.GC
         CallPrivate(main, "TabControl1_Click", main.tab_controll_TB_C, EventArgs.Empty)
         Check(main.Mnu_laden_c.Enabled And Not main.Mnu_Laden.Enabled And main.Mnu_Black_bearbeiten_C.Enabled, "the cache menus on the cache tab")

@@ -1,14 +1,6 @@
 ''' <summary>Job 5: logging one trackable, and the rules its log rests on.</summary>
 Public Module TrackableTests
 
-    Private Function Ready() As Form_Hauptfenster
-        App.Fresh()
-        Dim main = App.Start()
-        App.SignIn(main)
-        Check(IsLogon, "signed in")
-        Return main
-    End Function
-
     Private Sub Send(main As Form_Hauptfenster, action As RadioButton, code As String, Optional text As String = "Danke")
         action.Checked = True
         main.TXT_TB.Text = code
@@ -17,7 +9,7 @@ Public Module TrackableTests
     End Sub
 
     Public Sub EachActionIsLoggedOnTheSiteWithTheCounter()
-        Dim main = Ready()
+        Dim main = App.SignedIn()
         main.chk_Nummer.Checked = True : main.txt_nummer.Text = "3"
         Send(main, main.opt_action1, "K7P2QX", "Gegriffen Nr. %N%")
         Same(mainStatus20, main.Status.Text)
@@ -37,7 +29,7 @@ Public Module TrackableTests
     End Sub
 
     Public Sub DebugBlacklistAndUnusableTrackablesLogNothing()
-        Dim main = Ready()
+        Dim main = App.SignedIn()
         main.CHK_Debug.Checked = True
         Send(main, main.opt_action4, "Q2W3E4", "Nur simuliert")
         Same(mainStatus21, main.Status.Text)
@@ -53,7 +45,7 @@ Public Module TrackableTests
     End Sub
 
     Public Sub AnOfferedTypeIsAskedForAndAnEarlierLogQuestioned()
-        Dim main = Ready()
+        Dim main = App.SignedIn()
         Answer = Function(t) If(t = mainLogError21, DialogResult.No, DialogResult.OK)
         Send(main, main.opt_action3, "M4R8TZ")
         Same(mainStatus17, main.Status.Text)
