@@ -115,9 +115,9 @@ Partial Public Class Form_Hauptfenster
 
         'Archived Cache?
         If InStr(tmpHTML, HTcacheArchived) <> 0 Then
-            ' The "all" and abort buttons are only enabled when Batch is set. The form is made
+            ' The "all" and abort buttons are only enabled when BatchC is set. The form is made
             ' taller to show them.
-            If Batch = True Then
+            If BatchC = True Then
                 Form_Entscheidung_GC_Archiv.btn_Abbruch.Enabled = True
                 Form_Entscheidung_GC_Archiv.btn_alle_ja.Enabled = True
                 Form_Entscheidung_GC_Archiv.btn_alle_nein.Enabled = True

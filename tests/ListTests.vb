@@ -66,10 +66,12 @@ Public Module ListTests
         Same(0, main.CacheListe.Items.Count)
         main.Mnu_laden_c.PerformClick()
         Same(3, main.CacheListe.Items.Count, "loaded")
+        main.CacheName.Text = "GC3GHI" : main.cmd_add_2_liste_c.PerformClick()
         main.TXT_Eintrag_c.Text = "Log: #@#" : main.opt_action_c3.Checked = True
+        Decide = Function(f) If(f.Controls.Find("btn_alle_nein", True)(0).Enabled, "btn_alle_nein", "btn_Ja")
         main.CacheListe_exec.PerformClick()
         WaitFor(Function() Forms.Form_BatchResult.Visible, "the batch result")
-        Same("gc9zzz cache unknown", Forms.Form_BatchResult.batchResult.Items(0))
+        Same("gc3ghi cache archived|gc9zzz cache unknown", String.Join("|", Forms.Form_BatchResult.batchResult.Items.Cast(Of String)))
         Check(App.SitePage("/seek/cache_details.aspx?wp=GC2DEF").Contains("anna: Write note Log: mühle" & vbLf & "gut"), "the cache's own text")
     End Sub
 
