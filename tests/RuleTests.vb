@@ -42,3 +42,27 @@ Public Module RuleTests
     End Sub
 
 End Module
+
+''' <summary>The page analyses: a field the site renamed is taken over and stored where the next start reads it.</summary>
+Public Module FieldAnalysisTests
+
+    Public Sub RenamedFieldsAreStoredWhereTheNextStartReadsThem()
+        App.Fresh()
+        Dim ini = Path.Combine(AppFolder, "server.ini")
+        File.WriteAllText(ini, File.ReadAllText(ini).Replace("HTlogTypeName=ctl00$ContentBody$LogBookPanel1$ddLogType", "HTlogTypeName=alt$ddLogType").Replace("HTlogCacheTextName=ctl00$ContentBody$LogBookPanel1$uxLogInfo", "HTlogCacheTextName=alt$uxLogInfo"))
+        For round = 1 To 2
+            Shown.Clear()
+            Dim main = App.Start()
+            App.SignIn(main)
+            main.opt_action4.Checked = True : main.TXT_TB.Text = "M4R8TZ" : main.TXT_Eintrag.Text = "Runde " & round
+            main.CMD_Send.PerformClick()
+            main.tab_controll_TB_C.SelectedTab = main.GC
+            main.opt_action_c3.Checked = True : main.txt_gc.Text = "GC2DEF" : main.TXT_Eintrag_c.Text = "Runde " & round
+            main.CMD_Send_c.PerformClick()
+            Check(App.SitePage("/track/details.aspx?tracker=M4R8TZ").Contains("Note Runde " & round) And App.SitePage("/seek/cache_details.aspx?wp=GC2DEF").Contains("Write note Runde " & round), "logged in round " & round)
+            Same(If(round = 1, 2, 0), Shown.Where(Function(t) t.StartsWith(mainLoginError1)).Count, "renames noticed in round " & round)
+            App.Close()
+        Next
+    End Sub
+
+End Module
