@@ -39,10 +39,11 @@ Module App
         Registry_Wert_schreiben("HKCU", "Software\tblogger", "FB", "schon gesendet")
     End Sub
 
-    ''' <summary>The version.ini that the update stand-in serves: the current version plus these lines.</summary>
+    ''' <summary>The version.ini that the update stand-in serves: the current version, changed by these lines.</summary>
     Public Sub VersionIni(ParamArray lines As String())
         Dim v = Reflection.Assembly.GetAssembly(GetType(Form_Intro)).GetName.Version
-        File.WriteAllLines(StateFile("version.ini"), {"[net]", String.Format("version={0:000}.{1:000}.{2:000}", v.Major, v.Minor, v.Revision), "server=001", "language=001"}.Concat(lines))
+        Dim base = {String.Format("version={0:000}.{1:000}.{2:000}", v.Major, v.Minor, v.Revision), "server=001", "language=001"}
+        File.WriteAllLines(StateFile("version.ini"), {"[net]"}.Concat(base.Where(Function(b) Not lines.Any(Function(l) l.Split("="c)(0) = b.Split("="c)(0)))).Concat(lines))
     End Sub
 
     Public Function StateFile(name As String) As String

@@ -4,7 +4,6 @@ Public Module ExitUpdateTests
     Public Sub UpdateDownloadsWritesUpdateIniAndStartsTheUpdater()
         App.Fresh()
         App.VersionIni("version=999.000.000")
-        File.WriteAllLines(StateFile("version.ini"), File.ReadAllLines(StateFile("version.ini")).Where(Function(l) Not l.StartsWith("version=0")))
         Dim output = RunChild("StartAgreeing")
         Check(output.Any(Function(l) l.Contains("Programversion")), "the update offered: " & String.Join(" / ", output))
         Check(Not output.Contains("RETURNED"), "the program ended")
@@ -18,8 +17,7 @@ Public Module ExitUpdateTests
 
     Public Sub ADeclinedForcedUpdateEndsTheProgram()
         App.Fresh()
-        App.VersionIni("verbindlich=ja")
-        File.WriteAllLines(StateFile("version.ini"), File.ReadAllLines(StateFile("version.ini")).Select(Function(l) If(l.StartsWith("version="), "version=999.000.000", l)))
+        App.VersionIni("version=999.000.000", "verbindlich=ja")
         Dim output = RunChild("StartRefusing")
         Check(output.Any(Function(l) l.Contains(splashVerbindlich)), "the forced update offered")
         Check(Not output.Contains("RETURNED") And Not File.Exists(Path.Combine(AppFolder, "update.ini")), "ended without update")

@@ -1,14 +1,15 @@
 ''' <summary>Job 1: the start with version.ini, its messages, the ini updates and the offline start.</summary>
 Public Module StartTests
 
-    Public Sub FirstStartShowsMessagesFetchesIniFilesAndOpensTheStartPage()
-        App.Fresh(withFiles:=False)
+    Public Sub StartShowsMessagesFetchesNewerIniFilesAndOpensTheStartPage()
+        App.Fresh()
+        File.AppendAllText(Path.Combine(AppFolder, "server.ini"), ";alte Fassung" & vbLf)
         App.VersionIni("pmsg=1", "pmsg1=Immer zu sehen", "emsg=1", "emsgnr1=7", "emsg1=Nur einmal", "server=002", "language=002")
         Answer = Function(t) If(t.Contains("neuere Version"), DialogResult.Yes, DialogResult.OK)
         Dim main = App.Start()
         Check(Shown.Any(Function(t) t = "Immer zu sehen") And Shown.Any(Function(t) t = "Nur einmal"), "both messages")
         Check(Shown.Any(Function(t) t.Contains("Server.ini")) And Shown.Any(Function(t) t.Contains("Language.ini")), "the ini files offered")
-        Check(File.Exists(Path.Combine(AppFolder, "server.ini")) And File.Exists(Path.Combine(AppFolder, "language.ini")), "the ini files fetched")
+        Check(Not File.ReadAllText(Path.Combine(AppFolder, "server.ini")).Contains(";alte Fassung") And File.Exists(Path.Combine(AppFolder, "language.ini")), "the ini files fetched again")
         Check(Not File.Exists(Path.Combine(AppFolder, "version.ini")), "version.ini removed")
         Same("Logindaten", main.Frame_Login.Text)
         Check(Not main.CMD_Logoff.Enabled, "signed out")
