@@ -2,7 +2,7 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Test runner: runs every Public Sub of the test modules on one STA thread with a message loop,
-''' answers the program's message boxes from a queue and prints "N passed, N failed".
+''' answers the program's message boxes and dialogs as each test says and prints "N passed, N failed".
 ''' </summary>
 Module Harness
 

@@ -296,7 +296,7 @@ Namespace Mono.WebKit
         End Property
         Public Property Node(index As Integer) As INode Implements INodeList.Item
             Get
-                Return DirectCast(MyBase.Item(index), INode)
+                Return Element(index)
             End Get
             Set(value As INode)
             End Set

@@ -23,6 +23,10 @@ Module Site
         Public Code, PublicCode, Name, Id, State, Holder As String
         Public InCollection As Boolean
     End Class
+    Class Cache
+        Public Code, Name As String
+        Public Archived As Boolean
+    End Class
     Class Log
         Public Luid, Target, User, Type, Text, Cache As String
         Public Day As Date
@@ -30,7 +34,7 @@ Module Site
 
     Private Accounts As New Dictionary(Of String, Account)(StringComparer.OrdinalIgnoreCase)
     Private Trackables As New List(Of Trackable)
-    Private Caches As New Dictionary(Of String, String())(StringComparer.OrdinalIgnoreCase)
+    Private Caches As New Dictionary(Of String, Cache)(StringComparer.OrdinalIgnoreCase)
     Private Logs As New List(Of Log)
     Private Sessions As New Dictionary(Of String, String)
 
@@ -47,7 +51,7 @@ Module Site
                 Case "account" : Accounts(f(1)) = New Account With {.Name = f(1), .Password = f(2), .DateFormat = f(3)}
                 Case "trackable" : Trackables.Add(New Trackable With {.Code = f(1), .PublicCode = f(2), .Name = f(3), .State = f(4), .Holder = f(5),
                                        .Id = New Guid(MD5.Create.ComputeHash(Encoding.UTF8.GetBytes(f(1)))).ToString})
-                Case "cache" : Caches(f(1)) = f
+                Case "cache" : Caches(f(1)) = New Cache With {.Code = f(1), .Name = f(2), .Archived = f(3) = "yes"}
             End Select
         Next
         If File.Exists(Journal) Then
@@ -127,33 +131,34 @@ Module Site
                 If tbw Is Nothing OrElse tbw.State <> "active" Then Return Page(user, "<p>Dieses Trackable kann nicht geloggt werden.</p>")
                 Dim offered = If(tbw.Holder = user, {"4"}, If(Caches.ContainsKey(tbw.Holder), {"13", "19", "48", "4"}, {"19", "48", "4"}))
                 Dim message = ""
+                Dim day As Date
                 If post Then
-                    message = Check(form, acct, offered)
+                    message = Check(form, acct, offered, day)
                     If message = "" AndAlso Not String.Equals(form(Field & "tbCode"), tbw.Code, StringComparison.OrdinalIgnoreCase) Then message = "Der Tracking Code ist falsch."
                     If message = "" Then
-                        Change("log", Guid.NewGuid.ToString, tbw.Id, user, form(Field & "ddLogType"), ParseDay(form, acct).Ticks.ToString, LogText(form), "")
+                        Change("log", Guid.NewGuid.ToString, tbw.Id, user, form(Field & "ddLogType"), day.Ticks.ToString, LogText(form), "")
                         Return Page(user, "<p>Ihr Log für " & Enc(tbw.Name) & " wurde gespeichert.</p>")
                     End If
                 End If
                 Return Page(user, "<h2>Log für " & Enc(tbw.Name) & "</h2><p class=""error"">" & Enc(message) & "</p>" & LogForm("/track/log.aspx?wid=" & tbw.Id, acct, offered.Select(Function(t) New KeyValuePair(Of String, String)(t, TbTypes(t))), "<p>Tracking Code: <input type=""text"" name=""" & Field & "tbCode"" value=""""></p>"))
             Case "/seek/log.aspx"
                 If Not Caches.ContainsKey(form("id")) Then Return Page(user, "<p>Dieser Cache existiert nicht.</p>")
-                Dim code = Caches(form("id"))(1)
+                Dim geocache = Caches(form("id"))
                 Dim message = ""
+                Dim day As Date
                 If post Then
-                    message = Check(form, acct, CacheTypes.Keys.ToArray)
+                    message = Check(form, acct, CacheTypes.Keys.ToArray, day)
                     If message = "" Then
-                        Dim day = ParseDay(form, acct)
-                        Change("log", Guid.NewGuid.ToString, code, user, form(Field & "ddLogType"), day.Ticks.ToString, LogText(form), "")
+                        Change("log", Guid.NewGuid.ToString, geocache.Code, user, form(Field & "ddLogType"), day.Ticks.ToString, LogText(form), "")
                         For Each key In form.AllKeys.Where(Function(k) k IsNot Nothing AndAlso k.EndsWith("$ddlAction") AndAlso form(k).EndsWith("_Visited"))
                             Dim tbv = Trackables.FirstOrDefault(Function(t) t.Id = form(key).Replace("_Visited", "") And t.Holder = user)
-                            If tbv IsNot Nothing Then Change("log", Guid.NewGuid.ToString, tbv.Id, user, "75", day.Ticks.ToString, "", code)
+                            If tbv IsNot Nothing Then Change("log", Guid.NewGuid.ToString, tbv.Id, user, "75", day.Ticks.ToString, "", geocache.Code)
                         Next
-                        Return Page(user, "<p>Ihr Log für " & Enc(Caches(code)(2)) & " wurde gespeichert.</p>")
+                        Return Page(user, "<p>Ihr Log für " & Enc(geocache.Name) & " wurde gespeichert.</p>")
                     End If
                 End If
                 Dim inventory = Trackables.Where(Function(t) t.Holder = user And Not t.InCollection).Select(Function(t, i) InventoryRow(t, i))
-                Return Page(user, "<h2>Log für " & Enc(Caches(code)(2)) & "</h2><p class=""error"">" & Enc(message) & "</p>" & LogForm("/seek/log.aspx?id=" & code, acct, CacheTypes, "<table id=""tblTravelBugs"">" & String.Concat(inventory) & "</table>"))
+                Return Page(user, "<h2>Log für " & Enc(geocache.Name) & "</h2><p class=""error"">" & Enc(message) & "</p>" & LogForm("/seek/log.aspx?id=" & geocache.Code, acct, CacheTypes, "<table id=""tblTravelBugs"">" & String.Concat(inventory) & "</table>"))
         End Select
         Return New Response With {.Status = "404 Not Found", .Body = Encoding.UTF8.GetBytes("<html><body>404</body></html>")}
     End Function
@@ -167,19 +172,15 @@ Module Site
         Return "<tr><td>" & t.PublicCode & "</td><td>" & Enc(t.Name) & "</td><td><select name=""" & Field & "uxTrackables$repTravelBugs$ctl" & i.ToString("00") & "$ddlAction""><option value=""" & t.Id & """ selected=""selected"">Keine Aktion</option><option value=""" & t.Id & "_Visited"">Besucht</option></select></td></tr>"
     End Function
 
-    Private Function Check(form As Specialized.NameValueCollection, acct As Account, offered As String()) As String
+    ''' <summary>What is wrong with a posted log, or ""; day is its date in the user's format.</summary>
+    Private Function Check(form As Specialized.NameValueCollection, acct As Account, offered As String(), ByRef day As Date) As String
         If Not offered.Contains(form(Field & "ddLogType")) Then Return "Bitte einen angebotenen Logtyp wählen."
-        Dim day As Date
         If Not Date.TryParseExact(form(Field & "uxDateVisited"), acct.DateFormat, CultureInfo.InvariantCulture, DateTimeStyles.None, day) OrElse day > Now Then Return "Das Datum ist ungültig."
         Return ""
     End Function
 
     Private Function LogText(form As Specialized.NameValueCollection) As String
         Return form(Field & "uxLogInfo") & If(form(Field & "chkEncrypt") <> "", " [verschlüsselt]", "")
-    End Function
-
-    Private Function ParseDay(form As Specialized.NameValueCollection, acct As Account) As Date
-        Return Date.ParseExact(form(Field & "uxDateVisited"), acct.DateFormat, CultureInfo.InvariantCulture)
     End Function
 
     Private Function LogForm(action As String, acct As Account, types As IEnumerable(Of KeyValuePair(Of String, String)), extra As String) As String
@@ -195,15 +196,15 @@ Module Site
         If tb Is Nothing Then Return Page(user, "<p>Dieses Trackable existiert nicht.</p>")
         If tb.State = "inactive" Then Return Page(user, "<p>Dieses Trackable ist noch nicht aktiviert.</p>")
         If tb.State = "locked" Then Return Page(user, "<p>Dieses Trackable ist gesperrt.</p>")
-        Return Page(user, "<h2>" & tb.PublicCode & " " & Enc(tb.Name) & "</h2><p>Im Besitz von: " & Enc(If(Caches.ContainsKey(tb.Holder), Caches(tb.Holder)(2), tb.Holder)) & "</p>" &
+        Return Page(user, "<h2>" & tb.PublicCode & " " & Enc(tb.Name) & "</h2><p>Im Besitz von: " & Enc(If(Caches.ContainsKey(tb.Holder), Caches(tb.Holder).Name, tb.Holder)) & "</p>" &
             "<p><a href=""/track/log.aspx?wid=" & tb.Id & """>Log eintragen</a></p>" & LogList(tb.Id, TbTypes))
     End Function
 
     Private Function CachePage(user As String, code As String) As Response
         If code Is Nothing OrElse Not Caches.ContainsKey(code) Then Return Page(user, "<p>Dieser Cache existiert nicht.</p>")
         Dim c = Caches(code)
-        Return Page(user, "<h2>" & c(1) & " " & Enc(c(2)) & "</h2>" & If(c(3) = "yes", "<p>Dieser Cache ist archiviert.</p>", "") &
-            "<p><a href=""/seek/log.aspx?id=" & c(1) & """>Log eintragen</a></p>" & LogList(c(1), CacheTypes))
+        Return Page(user, "<h2>" & c.Code & " " & Enc(c.Name) & "</h2>" & If(c.Archived, "<p>Dieser Cache ist archiviert.</p>", "") &
+            "<p><a href=""/seek/log.aspx?id=" & c.Code & """>Log eintragen</a></p>" & LogList(c.Code, CacheTypes))
     End Function
 
     Private Function LogList(target As String, types As Dictionary(Of String, String)) As String
