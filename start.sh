@@ -2,7 +2,8 @@
 # Builds TB-Logger and its stand-ins and starts the program with them:  bash start.sh
 # The tests run in the same set-up:                                     bash start.sh test [name]
 # Settings: STUB_PORT (stand-in server's port), TB_APPDATA (the program's data folder),
-# STUB_STATE (the stand-ins' state: site journal, feedback, desktop calls).
+# STUB_STATE (the stand-ins' state: site journal, feedback, desktop calls), STUB_TEST_PORT (the
+# test run's port). The test run has a HOME (and so a Mono registry) of its own.
 set -e
 cd "$(dirname "$0")"
 ROOT=$PWD
@@ -17,7 +18,7 @@ projects="src/TBLogger.vbproj stubs/engine/mono-webkit.vbproj stubs/server/StubS
 for p in $projects; do dotnet build -nologo -v q "-clp:NoSummary;ErrorsOnly" "$p"; done
 
 export STUB_PORT=${STUB_PORT:-8631}
-[ "$1" = test ] && export STUB_STATE=${STUB_STATE:-$(mktemp -d)}
+if [ "$1" = test ]; then export STUB_PORT=${STUB_TEST_PORT:-8632} HOME=$(mktemp -d) STUB_STATE=${STUB_STATE:-$(mktemp -d)}; fi
 export STUB_STATE=${STUB_STATE:-$ROOT/.run/state}
 export appdata=${TB_APPDATA:-$ROOT/.run/appdata}
 mkdir -p "$STUB_STATE" "$appdata" ~/.mono/registry/CurrentUser/software
@@ -35,6 +36,6 @@ if [ "$1" = test ]; then
   mono tests/bin/Debug/TBLogger.Tests.exe "$@"
 else
   mono src/bin/Debug/TB-Logger.exe
-  # an update starts the program anew through Update.exe: wait for that start too
-  while pgrep -f "$ROOT/src/bin/Debug/TB-Logger.exe" >/dev/null; do sleep 1; done
+  # an update starts the program anew through Update.exe: wait for the updater and that start too
+  while pgrep -f "$ROOT/src/bin/Debug/TB-Logger.exe|$appdata.tb-logger.Update.exe" >/dev/null; do sleep 1; done
 fi
