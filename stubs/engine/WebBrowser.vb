@@ -41,10 +41,6 @@ Namespace Mono.WebKit
 
         Public Sub New(serverType As Type)
             MyBase.New(serverType)
-            ' Mono calls a context-bound proxy's methods straight on the proxy, past Invoke, when its
-            ' context is the calling thread's; both are empty on the finalizer thread at the end
-            ' (WebBrowser.Dispose -> Shutdown), so the proxy gets a context of its own.
-            GetType(RealProxy).GetField("_targetContext", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Me, New Contexts.Context)
         End Sub
 
         Public Property TypeName As String = GetType(WebBrowser).FullName Implements IRemotingTypeInfo.TypeName
@@ -76,9 +72,10 @@ Namespace Mono.WebKit
         Private ReadOnly CookieHosts As New HashSet(Of String)
         Private Current As Node
 
-        ' At the end Mono finalizes every object that is left, the program's controls in any order,
-        ' and some of Mono's WinForms finalizers then throw (a ToolStripControlHost's after its form's
-        ' font is gone): the process ends once its exit handlers have run, without those finalizers.
+        ' At the end Mono finalizes every object that is left, in any order, and those finalizers
+        ' throw: the WebBrowser's Shutdown reaches this proxy without a body (the finalizer thread has
+        ' no context then), a ToolStripControlHost's finds its form's font gone. So the process ends
+        ' once its exit handlers have run, without those finalizers.
         Shared Sub New()
             AddHandler AppDomain.CurrentDomain.ProcessExit,
                 Sub(sender, e)
