@@ -9,7 +9,7 @@ Public Module ExitUpdateTests
         Check(Not output.Contains("RETURNED"), "the program ended")
         Dim ini = File.ReadAllText(Path.Combine(AppFolder, "update.ini"))
         Check(ini.Contains("alteDatei= ""TB-Logger.exe""") And ini.Contains("neueDatei= ""TB-Logger.ex""") And ini.Contains("neueVersion= ""999.000.000"""), ini)
-        WaitFor(Function() File.Exists(Path.Combine(AppFolder, "update.log")), "the updater", 30)
+        WaitFor(Function() File.Exists(Path.Combine(AppFolder, "update.log")) AndAlso File.ReadAllText(Path.Combine(AppFolder, "update.log")).Contains("pid "), "the updater", 30)
         Dim log = File.ReadAllText(Path.Combine(AppFolder, "update.log"))
         Check(log.Contains("ersetzt: " & Path.Combine(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c), "TB-Logger.exe")), log)
         Process.GetProcessById(CInt(log.Split({"pid "}, StringSplitOptions.None)(1).Trim)).Kill()
