@@ -102,9 +102,9 @@ Public Class Form_Blacklist
     Private Sub Form_Blacklist_FormClosing(ByVal sender As Object, _
                                            ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        ' Every close request is cancelled, so this instance is never disposed; it leaves the
-        ' screen only through cmd_rueck, which hides it.
-        e.Cancel = True
+        ' The user's close request is cancelled, so this instance is not disposed; it leaves the
+        ' screen only through cmd_rueck, which hides it. A shutdown or an exit is not held up.
+        If e.CloseReason = CloseReason.UserClosing Then e.Cancel = True
 
     End Sub
 

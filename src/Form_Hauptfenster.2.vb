@@ -329,10 +329,9 @@ Partial Public Class Form_Hauptfenster
 
 
             If chk_history.Checked Then
-                If Not readHistory() Then
+                If readHistory() Then
+                    HistoryRead = True
                 End If
-                ' HistoryRead is set whether or not readHistory returns True.
-                HistoryRead = True
 
 
             End If

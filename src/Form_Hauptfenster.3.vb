@@ -89,6 +89,7 @@ Partial Public Class Form_Hauptfenster
             SendButton = Nothing
         Catch ex As Exception
             MsgBox(mainLogError7 & vbNewLine & ex.Message, MsgBoxStyle.Critical, mainHistoryError5)
+            Action_running(False)
             Exit Sub
         End Try
 
@@ -139,9 +140,9 @@ Partial Public Class Form_Hauptfenster
 
         If chk_history.Checked And Not HistoryRead Then
             If LogLevel.LogLogin Then writeLog(LogFile, "Lese TB Loghistory")
-            If Not readHistory() Then
+            If readHistory() Then
+                HistoryRead = True
             End If
-            HistoryRead = True
             If LogLevel.LogLogin Then writeLog(LogFile, "TB Loghistory gelesen")
         End If
 

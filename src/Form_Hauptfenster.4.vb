@@ -156,7 +156,7 @@ Partial Public Class Form_Hauptfenster
             ' "wid=", InStr is 0 and the value becomes the URL from its fourth character on.
             itmfoo.SubItems.Add(Mid(goodurl, InStr(goodurl, "wid=") + 4))
 
-            lv_item_url.Items.Add(itmfoo)
+            If goodurl <> "" Then lv_item_url.Items.Add(itmfoo)
 
             defaulturl = Mid(goodurl, InStr(goodurl, "wid=") + 4)
         End If
@@ -227,7 +227,9 @@ Partial Public Class Form_Hauptfenster
                 If readHistory() = False Then
 
                     If LogLevel.LogTB Then writeLog(LogFile, "History kann nicht gelesen werden -> Abbruch")
-
+                    If Batch = False Then
+                        Call Action_running(False)
+                    End If
                     Exit Sub
                 End If
 
@@ -441,7 +443,7 @@ Partial Public Class Form_Hauptfenster
                 ' Puffer is reused here to hold the MsgBoxResult.
                 Puffer = MsgBox(mainLogError21, MsgBoxStyle.YesNo, mainLogError22)
                 If Puffer = MsgBoxResult.Yes Then
-                    Call Feld_ausfuellen(instance, HTlogType, "48", False, "LogTB")
+                    Call Feld_ausfuellen(instance, HTlogType, "19", False, "LogTB")
                     logaction = "grab it"
                 Else
                     Status.Text = mainStatus17

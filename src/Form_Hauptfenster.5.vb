@@ -243,10 +243,10 @@ Partial Public Class Form_Hauptfenster
         If LogLevel.LogGC Then
             writeLog(LogFile, "Felder werden ausgefuellt")
         End If
-        ' A missing date field ends the whole program via End after the message when Batch is
+        ' A missing date field ends the whole program via End after the message when BatchC is
         ' False. Otherwise only this item is skipped with an error result.
         If Feld_ausfuellen(instance, HTlogCacheDate, setHTdate(Me.Logdatum_c.Value.Date, webDateFormat), False, "LogGC") = False Then
-            If Not (Batch) Then
+            If Not (BatchC) Then
                 Call MsgBox(mainLogError24 & HTlogCacheDate.Name & mainError7 & vbCrLf & mainError8, MsgBoxStyle.Critical, mainError4)
                 If LogLevel.Log Then
                     writeLog(LogFile, "Programmende GC Datum")
@@ -263,14 +263,15 @@ Partial Public Class Form_Hauptfenster
 
         ' GC Logtyp
         If Feld_ausfuellen(instance, HTlogCacheType, tmp_LogTypNr, False, "LogGC") = False Then
-            ' A missing log type field ends the program without a message when Batch is False.
-            ' Otherwise the item is skipped and batchItemResult keeps its previous value.
-            If Not (Batch) Then
+            ' A missing log type field ends the program without a message when BatchC is False.
+            ' Otherwise the item is skipped with an error result.
+            If Not (BatchC) Then
                 If LogLevel.Log Then
                     writeLog(LogFile, "Programmende GC Logtyp")
                 End If
                 End
             Else
+                batchItemResult = "ERROR " & HTlogCacheType.Name
                 If LogLevel.LogGC Then
                     writeLog(LogFile, "Logtyp nicht gefunden, Abbruch")
                 End If
@@ -287,12 +288,13 @@ Partial Public Class Form_Hauptfenster
 
         ' Log Text eintragen
         If Feld_ausfuellen(instance, HTlogCacheText, tmp_LogTxt, True, "LogGC") = False Then
-            ' Unlike the date and type fields, this message appears even when Batch is set.
+            ' Unlike the date and type fields, this message appears even when BatchC is set.
             Call MsgBox(mainLogError19 & HTlogCacheText.Name & mainError7 & vbCrLf & mainError8, MsgBoxStyle.Critical, mainError4)
             batchItemResult = "ERROR Logtext"
             If LogLevel.LogGC Then
                 writeLog(LogFile, "Logtext nicht ok, Abbruch")
             End If
+            If BatchC = False Then Action_running(False)
             Exit Sub
         End If
 
@@ -306,6 +308,7 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogGC Then
                     writeLog(LogFile, "Encrypt on nicht ok, Abbruch")
                 End If
+                If BatchC = False Then Action_running(False)
                 Exit Sub
             End If
         Else
@@ -316,6 +319,7 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogGC Then
                     writeLog(LogFile, "Encrypt off nicht ok, Abbruch")
                 End If
+                If BatchC = False Then Action_running(False)
                 Exit Sub
             End If
         End If
@@ -383,12 +387,14 @@ Partial Public Class Form_Hauptfenster
             Catch ex As Exception
                 Call MsgBox(mainLogError7, MsgBoxStyle.Critical, mainError4)
                 batchItemResult = "ERROR TB 2 visit"
+                If BatchC = False Then Action_running(False)
                 Exit Sub
             End Try
 
             If mustFind = False Then
                 Call MsgBox(mainLogError23, MsgBoxStyle.Critical, mainError4)
                 batchItemResult = "ERROR TB 2 visit - 2"
+                If BatchC = False Then Action_running(False)
                 Exit Sub
             End If
 
@@ -414,6 +420,7 @@ Partial Public Class Form_Hauptfenster
                     Call MsgBox(mainLogError6 & HTlogCacheButton.Name & mainLogError2 & vbCrLf & mainLogError3, MsgBoxStyle.Critical, mainError4)
                     Me.Status.Text = mainStatus35
                     batchItemResult = "ERROR Send Button"
+                    If BatchC = False Then Action_running(False)
                     Exit Sub
                 End If
             Catch ex As Exception

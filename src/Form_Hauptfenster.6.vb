@@ -272,7 +272,7 @@ Partial Public Class Form_Hauptfenster
 
                     CacheListe.Items.Add(gcCode.Trim)
                     dupeCheck.Items.Add(gcCode.Trim)
-                Else
+                ElseIf gcCode.Trim.Length >= 5 Then
                     MsgBox(gcCode.Trim & " ist doppelt")
                 End If
             Next

@@ -170,7 +170,7 @@ Partial Public Class Form_Hauptfenster
             End
         End Try
         HtmlForm = Nothing
-        If LogLevel.LogLogin Then writeLog(LogFile, "*** Logfeldanalyse beendet")
+        If LogLevel.LogGC Then writeLog(LogFile, "*** Logfeldanalyse beendet")
     End Sub
 
     ''' <summary>
@@ -331,8 +331,7 @@ Partial Public Class Form_Hauptfenster
         If onLoadSperre Then Exit Sub
         If chk_history.Checked Then
             Action_running(True)
-            If Not readHistory() Then Exit Sub
-            HistoryRead = True
+            If readHistory() Then HistoryRead = True
             Action_running(False)
 
         Else

@@ -122,6 +122,8 @@ Partial Public Class Form_Hauptfenster
         If LogLevel.LogHisto Then writeLog(LogFile, "Historyseite aufgerufen, checke Tabellen")
 
         Tabellen = instance.Document.GetElementsByTagName("table")
+        HistoryView.Items.Clear()
+        ReDim History(0)
 
         For Each Tabelle In Tabellen
 
@@ -130,7 +132,7 @@ Partial Public Class Form_Hauptfenster
             tblZeilen = Tabelle.GetElementsByTagName("tr")
             If tblZeilen.Count > 0 Then
                 If LogLevel.LogHisto Then writeLog(LogFile, "Zeilen: " & tblZeilen.Count.ToString)
-                ProgressBar1.Maximum = tblZeilen.Count
+                ProgressBar1.Maximum = ZeilenZahl + tblZeilen.Count
             Else
                 If LogLevel.LogHisto Then writeLog(LogFile, "Tabelle enthält keine Zeilen -> Abbruch")
                 ' A table with no tr elements stops the whole read, not just this table. The
@@ -138,12 +140,11 @@ Partial Public Class Form_Hauptfenster
                 Exit Function
             End If
 
-            HistoryView.Items.Clear()
             ProgressBar1.Minimum = 0
             ProgressBar1.Visible = True
-            ' ZeilenZahl is incremented before it is used, so slot 0 stays empty and rows fill
-            ' slots 1 to Count.
-            ReDim History(tblZeilen.Count)
+            ' ZeilenZahl is incremented before it is used, so slot 0 stays empty and the rows of
+            ' every table follow one another from slot 1 on.
+            ReDim Preserve History(ZeilenZahl + tblZeilen.Count)
 
             For Each Zeile In tblZeilen ' lese Zeilen
                 ZeilenZahl = ZeilenZahl + 1
@@ -433,7 +434,8 @@ Partial Public Class Form_Hauptfenster
                 End If
             Next
         Catch ex As Exception
-
+            Feld_ausfuellen_Log("Fehler: " & ex.Message, fnLogOrt)
+            Return False
         End Try
 
         Feld_ausfuellen_Log("Feld " & fnButton.Name & " nicht gefunden", fnLogOrt)
@@ -451,12 +453,12 @@ Partial Public Class Form_Hauptfenster
         Dim postData As String
 
         postData = "s_subject="
-        postData = postData & Betreff
+        postData = postData & Net.WebUtility.UrlEncode(Betreff)
         postData = postData & "&s_message="
-        postData = postData & Message
+        postData = postData & Net.WebUtility.UrlEncode(Message)
         postData = postData & "&r_email=feedback%40feedback-host.example&from_email=feedback%40feedback-host.example&form_type=std_form&run=go"
 
-        ' The subject and the message are placed into the form body exactly as they are passed in.
+        ' The subject and the message are form-URL-encoded into the form body.
         returned = oHttp.GetResponse(url, postData)
 
         If returned.Contains("Danke, Ihre Nachricht wurde versandt!") Then

@@ -255,6 +255,7 @@ Public NotInheritable Class Form_Intro
     ' Programmeversion in Labels schreiben
     Dim EingabeArray() As String
     EingabeArray = Split(PVW, ".")
+    ReDim Preserve EingabeArray(2)
     lbl_Webver.Text = "Programmversion im Web: " & Val(EingabeArray(0)) & "." & Val(EingabeArray(1)) & "." & Val(EingabeArray(2))
     lbl_WEBsver.Text = System.String.Concat("Serverdatei im Web: ", SVW)
     lbl_WEBlanguage.Text = System.String.Concat("Languagedatei im Web: ", LVW)
@@ -279,7 +280,7 @@ Public NotInheritable Class Form_Intro
           DownloadOk = DownloadItem(ServerPath & "TB-Logger.exe", "TB-Logger.ex", AppPath & "\", ProgressBar1, ProxyData)
           If Not DownloadOk Then
             If LogLevel.LogUpdate Then writeLog(LogFile, "Programmdownload fehlgeschlagen")
-
+            Timer1.Enabled = True
             Exit Sub
           End If
 
@@ -298,7 +299,7 @@ Public NotInheritable Class Form_Intro
           DownloadOk = DownloadItem(ServerPath & "TB-Logger.exe", "TB-Logger.ex", AppPath & "\", ProgressBar1, ProxyData)
           If Not DownloadOk Then
             If LogLevel.LogUpdate Then writeLog(LogFile, "Programmdownload fehlgeschlagen")
-
+            Timer1.Enabled = True
             Exit Sub
           End If
           If LogLevel.LogUpdate Then writeLog(LogFile, "Programmdownload abgeschlossen")

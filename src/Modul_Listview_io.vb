@@ -23,7 +23,7 @@ Module Modul_Listview_io
 					For i As Integer = 1 To colcount - 1 'Die weiteren Spalten
 						' A tab inside a cell text turns into an extra column when the file is
 						' read back.
-						text.Append(vbTab & .Item(e).SubItems(i).Text) 'Text hinzufügen
+						text.Append(vbTab & If(i < .Item(e).SubItems.Count, .Item(e).SubItems(i).Text, "")) 'Text hinzufügen
 					Next
 					text.AppendLine() 'nächste Zeile
 				Next

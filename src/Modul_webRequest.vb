@@ -17,6 +17,7 @@ Module Modul_webRequest
         ' The status description is compared without regard to case; any text other than "ok"
         ' gives Nothing.
         If webResponse.StatusDescription.ToLower <> "ok" Then
+            webResponse.Close()
             Return Nothing
         End If
         Dim responseStream As Stream = webResponse.GetResponseStream()
@@ -56,7 +57,7 @@ Module Modul_webRequest
         If Not webResponse.Cookies Is Nothing AndAlso webResponse.Cookies.Count <> 0 Then
 
             For Each myCookie As Cookie In webResponse.Cookies
-                MessageBox.Show(myCookie.ToString)
+                Debug.Print(myCookie.ToString)
             Next
         End If
 
@@ -66,7 +67,10 @@ Module Modul_webRequest
             respStream = New System.IO.Compression.DeflateStream(respStream, System.IO.Compression.CompressionMode.Decompress)
         End If
 
-        Dim httpResult As String = (New StreamReader(respStream, ASCIIEncoding.ASCII)).ReadToEnd()
+        Dim respReader As New StreamReader(respStream, Encoding.UTF8)
+        Dim httpResult As String = respReader.ReadToEnd()
+        respReader.Close()
+        webResponse.Close()
         Return httpResult
     End Function
 

@@ -54,6 +54,8 @@ Module Module_Dateidownload
             iFStream.Close()
             Return True
         Catch ex As Exception
+            If iFStream IsNot Nothing Then iFStream.Close()
+            If iwebResp IsNot Nothing Then iwebResp.Close()
             MessageBox.Show("Fehler: " & vbCrLf & ex.Message, "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
             Return False
         End Try
