@@ -50,6 +50,7 @@ Public Module CacheTests
         main.txt_gc_visit.Text = "TB9XXXX"
         Send(main, main.opt_action_c3, "GC1ABC", "Mit fremdem TB")
         Check(Shown.Contains(mainLogError23), "a trackable not in the inventory")
+        Check(main.Frame_Logging_GC.Enabled And main.Menuleiste.Enabled, "the window usable again")
         Check(Not App.SitePage("/seek/cache_details.aspx?wp=GC1ABC").Contains("Nur simuliert"), "nothing sent in debug")
     End Sub
 

@@ -15,6 +15,15 @@ Public Module ExitUpdateTests
         Process.GetProcessById(CInt(log.Split({"pid "}, StringSplitOptions.None)(1).Trim)).Kill()
     End Sub
 
+    Public Sub AFailedDownloadLeadsOnToTheMainWindow()
+        App.Fresh()
+        App.VersionIni("version=999.000.000")
+        Directory.CreateDirectory(Path.Combine(AppFolder, "TB-Logger.ex"))
+        Answer = Function(t) If(t.Contains("Programversion"), DialogResult.Yes, DialogResult.OK)
+        App.Start()
+        Check(Shown.Any(Function(t) t.StartsWith("Fehler")) And Not File.Exists(Path.Combine(AppFolder, "update.ini")), "the failed download reported and no update")
+    End Sub
+
     Public Sub ADeclinedForcedUpdateEndsTheProgram()
         App.Fresh()
         App.VersionIni("version=999.000.000", "verbindlich=ja")

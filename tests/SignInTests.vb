@@ -24,6 +24,11 @@ Public Module SignInTests
         Check(Not IsLogon And main.CMD_Logon.Enabled And Not main.Frame_Logging.Visible, "signed out")
         App.SignIn(main)
         Same(sent + 1, File.ReadAllLines(feedback).Length, "feedback lines after the second sign-in")
+        ' A team name: its "&" and spaces reach the feedback unchanged.
+        main.CMD_Logoff.PerformClick()
+        Registry_Wert_loeschen("HKCU", "Software\tblogger", "FB")
+        App.SignIn(main, "Tom & Jerry")
+        Check(File.ReadAllLines(feedback).Last.StartsWith("User: Tom & Jerry auf ") And File.ReadAllLines(feedback).Last.EndsWith(vbTab & "Login ok"), "the team's feedback")
     End Sub
 
     Public Sub WithoutRememberMeTheNextStartIsSignedOutAndWrongPasswordsFail()
@@ -42,6 +47,14 @@ Public Module SignInTests
     Public Sub HistoryIsReadShownHiddenAndSavedInTheUsersDateFormat()
         App.Fresh()
         Dim main = App.Start()
+        ' An account without logs has an empty history, and its first log still goes out.
+        App.SignIn(main, "Tom & Jerry")
+        main.chk_history.Checked = True
+        main.opt_action2.Checked = True : main.TXT_TB.Text = "H5J6K7" : main.TXT_Eintrag.Text = "Erster Log"
+        main.CMD_Send.PerformClick()
+        Check(App.SitePage("/track/details.aspx?tracker=H5J6K7").Contains("Tom & Jerry: Discovered Erster Log"), "logged with an empty history")
+        main.chk_history.Checked = False
+        main.CMD_Logoff.PerformClick()
         App.SignIn(main, "bert", "passwort")
         Same("MM/dd/yyyy", webDateFormat)
         main.opt_action2.Checked = True : main.TXT_TB.Text = "H5J6K7" : main.TXT_Eintrag.Text = "Von Bert"
@@ -59,6 +72,10 @@ Public Module SignInTests
         Check(File.ReadAllText(FileAnswer).Contains(Now.ToString("dd.MM.yyyy") & vbTab & "Discovered" & vbTab & "Roter Ballon"), "the history saved")
         main.Mnu_Hist_verbergen.PerformClick()
         Check(Not main.HistoryView.Visible And main.tab_controll_TB_C.Visible, "the history hidden")
+        ' The site's date format changed since the sign-in: the history can't be read and the window stays usable.
+        main.chk_history.Checked = False : webDateFormat = "yyyy-MM-dd" : main.chk_history.Checked = True
+        Check(Shown.Contains(mainHistoryError4) And Not main.chk_history.Checked And main.Frame_Logging.Enabled And main.Menuleiste.Enabled, "an unreadable history reported")
+        webDateFormat = "MM/dd/yyyy" : main.chk_history.Checked = True
         App.Close()
         main = App.Start()
         Check(main.chk_history.Checked, "the history box restored")

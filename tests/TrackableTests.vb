@@ -51,7 +51,7 @@ Public Module TrackableTests
         Same(mainStatus17, main.Status.Text)
         Answer = Function(t) If(t = mainLogError21, DialogResult.Yes, DialogResult.OK)
         Send(main, main.opt_action3, "M4R8TZ", "Statt Retrieve")
-        Check(App.SitePage("/track/details.aspx?tracker=M4R8TZ").Contains("anna: Discovered Statt Retrieve"), "discovered instead")
+        Check(App.SitePage("/track/details.aspx?tracker=M4R8TZ").Contains("anna: Grabbed Statt Retrieve"), "grabbed instead")
         main.chk_history.Checked = True
         Check(HistoryRead, "the history read")
         Decide = Function(f) "btn_Nein"
@@ -59,7 +59,7 @@ Public Module TrackableTests
         Check(Shown.Any(Function(t) t.StartsWith("Form_Entscheidung: " & Now.ToString("dd.MM.yyyy"))), "asked with the earlier date")
         Same(mainStatus15, main.Status.Text)
         Decide = Function(f) "btn_Ja"
-        Send(main, main.opt_action2, "M4R8TZ", "Doch noch einmal")
+        Send(main, main.opt_action4, "M4R8TZ", "Doch noch einmal")
         Check(App.SitePage("/track/details.aspx?tracker=M4R8TZ").Contains("Doch noch einmal"), "logged again on yes")
     End Sub
 

@@ -15,6 +15,9 @@ Public Module WindowTests
         black.lb_Blacklist_work.SelectedItem = "gc1abc"
         black.contMenueDel.PerformClick()
         Same("gc1abc", black.txt_Code.Text)
+        Dim shutdown As New FormClosingEventArgs(CloseReason.WindowsShutDown, False)
+        CallPrivate(black, "OnFormClosing", shutdown)
+        Check(Not shutdown.Cancel, "a shutdown not held up")
         black.cmd_rueck.PerformClick()
         Check(main.Visible And Not black.Visible, "back to the main window")
         Same("k7p2qx", String.Join("|", lb_item_black.Items.Cast(Of String)))
