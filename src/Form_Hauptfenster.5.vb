@@ -294,7 +294,9 @@ Partial Public Class Form_Hauptfenster
             If LogLevel.LogGC Then
                 writeLog(LogFile, "Logtext nicht ok, Abbruch")
             End If
-            If BatchC = False Then Action_running(False)
+            If BatchC = False Then
+                Action_running(False)
+            End If
             Exit Sub
         End If
 
@@ -308,7 +310,9 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogGC Then
                     writeLog(LogFile, "Encrypt on nicht ok, Abbruch")
                 End If
-                If BatchC = False Then Action_running(False)
+                If BatchC = False Then
+                    Action_running(False)
+                End If
                 Exit Sub
             End If
         Else
@@ -319,7 +323,9 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogGC Then
                     writeLog(LogFile, "Encrypt off nicht ok, Abbruch")
                 End If
-                If BatchC = False Then Action_running(False)
+                If BatchC = False Then
+                    Action_running(False)
+                End If
                 Exit Sub
             End If
         End If
@@ -387,14 +393,18 @@ Partial Public Class Form_Hauptfenster
             Catch ex As Exception
                 Call MsgBox(mainLogError7, MsgBoxStyle.Critical, mainError4)
                 batchItemResult = "ERROR TB 2 visit"
-                If BatchC = False Then Action_running(False)
+                If BatchC = False Then
+                    Action_running(False)
+                End If
                 Exit Sub
             End Try
 
             If mustFind = False Then
                 Call MsgBox(mainLogError23, MsgBoxStyle.Critical, mainError4)
                 batchItemResult = "ERROR TB 2 visit - 2"
-                If BatchC = False Then Action_running(False)
+                If BatchC = False Then
+                    Action_running(False)
+                End If
                 Exit Sub
             End If
 
@@ -420,7 +430,9 @@ Partial Public Class Form_Hauptfenster
                     Call MsgBox(mainLogError6 & HTlogCacheButton.Name & mainLogError2 & vbCrLf & mainLogError3, MsgBoxStyle.Critical, mainError4)
                     Me.Status.Text = mainStatus35
                     batchItemResult = "ERROR Send Button"
-                    If BatchC = False Then Action_running(False)
+                    If BatchC = False Then
+                        Action_running(False)
+                    End If
                     Exit Sub
                 End If
             Catch ex As Exception
