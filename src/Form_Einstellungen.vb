@@ -118,7 +118,7 @@ Public Class Form_Einstellungen
         Me.Hide()
     End Sub
 
-    Private Sub cb_log_alle_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_log_alle.CheckedChanged
+    Private Sub chk_log_alle_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_log_alle.CheckedChanged
         If chk_log_alle.Checked = False Then
             ' Clearing each child raises its own CheckedChanged, so the registry is written once
             ' per changed child plus once more below.
@@ -160,7 +160,7 @@ Public Class Form_Einstellungen
         saveSettingsToReg()
     End Sub
 
-    Private Sub chk__CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_HistoToleranz.CheckedChanged
+    Private Sub chk_HistoToleranz_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_HistoToleranz.CheckedChanged
         saveSettingsToReg()
     End Sub
 

@@ -134,7 +134,7 @@ Partial Public Class Form_Hauptfenster
             End If
 
             '*** Suche Textareafeld
-            Dim Logtext As Integer = 0
+            Dim LogtextFelder As Integer = 0
             HtmlElemList = Browser.Document.GetElementsByTagName("textarea")
             If LogLevel.LogGC Then writeLog(LogFile, "Suche Textareafelder")
             For Each HtmlElem In HtmlElemList
@@ -145,7 +145,7 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogGC Then writeLog(LogFile, "pruefe Loginfo")
                 If Element.Contains(HTlogCacheText.Ident.ToLower) Then
                     If LogLevel.LogGC Then writeLog(LogFile, "---> " & Element & " enthaelt " & HTlogCacheText.Ident.ToLower)
-                    Logtext = Logtext + 1
+                    LogtextFelder = LogtextFelder + 1
                     If Element <> HTlogCacheText.Name.ToLower Then   ' feldnamen geändert
                         MsgBox(mainLoginError1 & HTlogCacheText.Name & " -> " & HtmlElem.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogCacheText.Name = HtmlElem.GetAttribute("name")    ' neuen Namen holen und in INI schreiben?
@@ -156,7 +156,7 @@ Partial Public Class Form_Hauptfenster
                     End If
                 End If
             Next
-            If Logtext <> 1 Then
+            If LogtextFelder <> 1 Then
                 MsgBox(mainLoginError5 & vbNewLine & mainLoginError3, MsgBoxStyle.Critical, "Error")
                 If LogLevel.Log Then writeLog(LogFile, "Programmende GC Logarea")
                 End
@@ -191,10 +191,10 @@ Partial Public Class Form_Hauptfenster
         HtmlForm = HtmlDoc.Forms(0)
 
         Try
-            Dim Login As Integer = 0
+            Dim LoginFelder As Integer = 0
 
             '*** Suche Inputfelder
-            Login = 0
+            LoginFelder = 0
             If LogLevel.LogLogin Then writeLog(LogFile, "Suche Inputfelder")
             HtmlElemList = Browser.Document.GetElementsByTagName("input")
             For Each HtmlElem In HtmlElemList
@@ -205,7 +205,7 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogLogin Then writeLog(LogFile, "pruefe Username")
                 If Element.Contains(HTloginName.Ident.ToLower) Then
                     If LogLevel.LogLogin Then writeLog(LogFile, "---> " & Element & " enthaelt " & HTloginName.Ident.ToLower)
-                    Login = Login + 1
+                    LoginFelder = LoginFelder + 1
                     If Element <> HTloginName.Name.ToLower Then     ' feldnamen geändert
                         MsgBox(mainLoginError1 & HTloginName.Name & " -> " & HtmlElem.GetAttribute("name"), MsgBoxStyle.Information, "Hinweise")
                         HTloginName.Name = HtmlElem.GetAttribute("name")    ' neuen Namen holen und in INI schreiben?
@@ -220,7 +220,7 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogLogin Then writeLog(LogFile, "pruefe Passwort")
                 If Element.Contains(HTloginPassword.Ident.ToLower) Then
                     If LogLevel.LogLogin Then writeLog(LogFile, "---> " & Element & " enthaelt " & HTloginPassword.Ident.ToLower)
-                    Login = Login + 1
+                    LoginFelder = LoginFelder + 1
                     If Element <> HTloginPassword.Name.ToLower Then    ' Feldname geändert
                         MsgBox(mainLoginError1 & HTloginPassword.Name & " -> " & HtmlElem.GetAttribute("name"), MsgBoxStyle.Information, "Hinweise")
                         HTloginPassword.Name = HtmlElem.GetAttribute("name")    ' neuen Namen holen und in INI schreiben?
@@ -235,7 +235,7 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogLogin Then writeLog(LogFile, "pruefe Cookie")
                 If Element.Contains(HTloginCookie.Ident.ToLower) Then
                     If LogLevel.LogLogin Then writeLog(LogFile, "---> " & Element & " enthaelt " & HTloginCookie.Ident.ToLower)
-                    Login = Login + 1
+                    LoginFelder = LoginFelder + 1
                     If Element <> HTloginCookie.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTloginCookie.Name & " -> " & HtmlElem.GetAttribute("name"), MsgBoxStyle.Information, "Hinweise")
                         HTloginCookie.Name = HtmlElem.GetAttribute("name")    ' neuen Namen holen und in INI schreiben?
@@ -250,7 +250,7 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogLogin Then writeLog(LogFile, "pruefe Senden Button")
                 If Element.Contains(HTloginButton.Ident.ToLower) Then
                     If LogLevel.LogLogin Then writeLog(LogFile, "---> " & Element & " enthaelt " & HTloginButton.Ident.ToLower)
-                    Login = Login + 1
+                    LoginFelder = LoginFelder + 1
                     If Element <> HTloginButton.Name.ToLower Then   ' feldnamen geändert
                         MsgBox(mainLoginError1 & HTloginButton.Name & " -> " & HtmlElem.GetAttribute("name"), MsgBoxStyle.Information, "Hinweise")
                         HTloginButton.Name = HtmlElem.GetAttribute("name")    ' neuen Namen holen und in INI schreiben?
@@ -263,7 +263,7 @@ Partial Public Class Form_Hauptfenster
             Next
             ' Username, password, cookie and button are counted together, so the total must be
             ' exactly 4. A missing field paired with a duplicate of another still gives 4.
-            If Login <> 4 Then
+            If LoginFelder <> 4 Then
                 If LogLevel.LogLogin Then writeLog(LogFile, "!!!!! Fehler: Min 1 Feld wurde nicht gefunden.")
                 MsgBox(mainLoginError2 & vbNewLine & mainLoginError3, MsgBoxStyle.Critical, "Error")
                 End
@@ -410,7 +410,7 @@ Partial Public Class Form_Hauptfenster
 #End Region
 
 #Region "MenuStrip"
-    Private Sub ListeBearbeitenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Mnu_Black_bearbeiten.Click, Mnu_Black_bearbeiten_C.Click
+    Private Sub Mnu_Black_bearbeiten_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Mnu_Black_bearbeiten.Click, Mnu_Black_bearbeiten_C.Click
         ' The main form is only hidden, not closed, so its state remains when the blacklist form
         ' is shown.
         Me.Hide()
@@ -423,7 +423,7 @@ Partial Public Class Form_Hauptfenster
         Registry_Wert_schreiben("HKCU", "Software\tblogger", "Delay", Nummer.Value)
     End Sub
 
-    Private Sub WebBrowser1_ProgressChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserProgressChangedEventArgs) Handles oIE.ProgressChanged
+    Private Sub oIE_ProgressChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserProgressChangedEventArgs) Handles oIE.ProgressChanged
         With Me.ProgressBar1
             ' Value must not exceed Maximum. If a new load reports a smaller maximum, for example
             ' Value 80 against MaximumProgress 50, Value is reset to 0 before Maximum is lowered.

@@ -2,7 +2,7 @@ Partial Public Class Form_Hauptfenster
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tab_controll_TB_C.Click
+    Private Sub tab_controll_TB_C_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tab_controll_TB_C.Click
         ' The tab is matched by its Name. Every tab other than "TB" enables the _c menu items and
         ' disables the TB ones.
         If tab_controll_TB_C.SelectedTab.Name = "TB" Then
@@ -87,8 +87,8 @@ Partial Public Class Form_Hauptfenster
     ''' <returns>Erfolg</returns>
     Private Function readHistory() As Boolean
         Dim tblZeilen As HtmlElementCollection
-        Dim tblSpalts As HtmlElementCollection
-        Dim tblTAs As HtmlElementCollection
+        Dim tblSpalten As HtmlElementCollection
+        Dim tblTags As HtmlElementCollection
         Dim Tabellen As HtmlElementCollection
         Dim Tabelle As HtmlElement
         Dim Zeile As HtmlElement
@@ -158,15 +158,15 @@ Partial Public Class Form_Hauptfenster
                     ProgressBar1.ProgressBar.Refresh()
                 End If
 
-                tblSpalts = Zeile.GetElementsByTagName("td")
+                tblSpalten = Zeile.GetElementsByTagName("td")
                 SpaltenZahl = 0
-                For Each Spalte In tblSpalts 'lese Zellen
+                For Each Spalte In tblSpalten 'lese Zellen
                     SpaltenZahl = SpaltenZahl + 1
                     Select Case SpaltenZahl
                         Case 1 'Art
                             If LogLevel.LogHisto Then writeLog(LogFile, "Spalte 1 suche Bild")
-                            tblTAs = Spalte.GetElementsByTagName("img")
-                            If tblTAs.Count = 0 Then
+                            tblTags = Spalte.GetElementsByTagName("img")
+                            If tblTags.Count = 0 Then
                                 If LogLevel.LogHisto Then writeLog(LogFile, "kein Bild -> Exit Feld for")
                                 SpaltenZahl = SpaltenZahl - 1
                                 ' This leaves the cell loop for the whole row, not just this cell.
@@ -175,7 +175,7 @@ Partial Public Class Form_Hauptfenster
                                 Exit For
                             End If
 
-                            For Each element In tblTAs
+                            For Each element In tblTags
                                 If LogLevel.LogHisto Then writeLog(LogFile, "Bild: " & element.OuterHtml.ToString)
                                 For i1 As Integer = 1 To LogArtCount
                                     ' The first LogArt entry whose image file name appears in the
@@ -200,8 +200,8 @@ Partial Public Class Form_Hauptfenster
                             If LogLevel.LogHisto Then writeLog(LogFile, "Datum " & History(ZeilenZahl).datum & " (" & History(ZeilenZahl).datum2 & ")")
                         Case 4 ' Titel und GUID
                             If LogLevel.LogHisto Then writeLog(LogFile, "Spalte 4 lese GUID + Titel")
-                            tblTAs = Spalte.GetElementsByTagName("a")
-                            For Each element In tblTAs
+                            tblTags = Spalte.GetElementsByTagName("a")
+                            For Each element In tblTags
                                 If LogLevel.LogHisto Then writeLog(LogFile, "A gefunden: " & element.OuterHtml)
                                 ' When a cell holds several links, each one overwrites Guid and
                                 ' Titel, so the last link in the cell wins.
@@ -218,8 +218,8 @@ Partial Public Class Form_Hauptfenster
                             If LogLevel.LogHisto Then writeLog(LogFile, "Land = " & History(ZeilenZahl).Land)
                         Case 6 'LUID
                             If LogLevel.LogHisto Then writeLog(LogFile, "Spalte 6 lese LUID")
-                            tblTAs = Spalte.GetElementsByTagName("a")
-                            For Each element In tblTAs
+                            tblTags = Spalte.GetElementsByTagName("a")
+                            For Each element In tblTags
                                 If LogLevel.LogHisto Then writeLog(LogFile, "A gefunden: " & element.OuterHtml)
                                 History(ZeilenZahl).Luid = Mid(element.GetAttribute("href"), InStr(element.GetAttribute("href").ToLower, "luid=") + 5)
                             Next
@@ -486,14 +486,14 @@ Partial Public Class Form_Hauptfenster
         NavTo(funcBrowser, HTurlAccountPreferences)
         If LogLevel.LogLogin Then writeLog(LogFile, "Profilseite geladen")
 
-        Dim submits As HtmlElementCollection
+        Dim selects As HtmlElementCollection
         Dim subOptions As HtmlElementCollection
         Dim element As HtmlElement
         Dim option1 As HtmlElement
 
         If LogLevel.LogLogin Then writeLog(LogFile, "Durchsuche Selectfelder nach " & funcElementName)
-        submits = funcBrowser.Document.GetElementsByTagName("select")
-        For Each element In submits
+        selects = funcBrowser.Document.GetElementsByTagName("select")
+        For Each element In selects
             If LogLevel.LogLogin Then writeLog(LogFile, "pruefe " & element.Name)
             If element.Name = funcElementName Then
                 If LogLevel.LogLogin Then writeLog(LogFile, "Feld gefunden")

@@ -285,16 +285,16 @@ Partial Public Class Form_Hauptfenster
             lb_item_black.Items.Clear()
 
 
-            Dim color As System.IO.StreamReader
+            Dim blackReader As System.IO.StreamReader
             Try
-                color =
+                blackReader =
             New System.IO.StreamReader(AppPath & "\TB-black.txt")
-                Do Until color.Peek = -1
+                Do Until blackReader.Peek = -1
                     ' Entries are lowercased on load, and Ende writes the list back as held, so
                     ' the saved file ends up lowercase.
-                    lb_item_black.Items.Add(LCase(color.ReadLine))
+                    lb_item_black.Items.Add(LCase(blackReader.ReadLine))
                 Loop
-                color.Close()
+                blackReader.Close()
                 ' Tag is set only after the whole file was read without an exception.
                 TBliste.Tag = AppPath & "\TB-black.txt"
 
@@ -374,15 +374,15 @@ Partial Public Class Form_Hauptfenster
         End If
 
         Try
-            Dim color2 As New System.IO.StreamWriter(AppPath & "\TB-black.txt", False)
+            Dim blackWriter As New System.IO.StreamWriter(AppPath & "\TB-black.txt", False)
 
             Dim i As Integer
             ' One line per list entry, in list order, which is the format the load loop reads
             ' back.
             For i = 0 To lb_item_black.Items.Count - 1
-                color2.WriteLine(lb_item_black.Items(i).ToString)
+                blackWriter.WriteLine(lb_item_black.Items(i).ToString)
             Next
-            color2.Close()
+            blackWriter.Close()
         Catch ex As Exception
         End Try
 

@@ -239,12 +239,12 @@ Partial Public Class Form_Hauptfenster
         If (CacheName.Text = "" Or Mid(CacheName.Text, 1, 2) <> "gc") Then Exit Sub
         dupeCheck.Items.Clear()
 
-        For Each Listeneitrag As Object In CacheListe.Items
-            If Listeneitrag.Contains("|") Then
-                Dim strArr As String() = Split(Listeneitrag, "|")
+        For Each Listeneintrag As Object In CacheListe.Items
+            If Listeneintrag.Contains("|") Then
+                Dim strArr As String() = Split(Listeneintrag, "|")
                 dupeCheck.Items.Add(strArr(0).ToLower)
             Else
-                dupeCheck.Items.Add(Listeneitrag.ToString.ToLower)
+                dupeCheck.Items.Add(Listeneintrag.ToString.ToLower)
             End If
         Next
 
@@ -624,7 +624,7 @@ Partial Public Class Form_Hauptfenster
         If chk_showBrowser.Checked = False Then Me.Height = 345
     End Sub
 
-    Private Sub Histroy_speichern(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mnu_Hist_speichern.Click
+    Private Sub History_speichern(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mnu_Hist_speichern.Click
         Dim Dateiname As String
         Dim SD As System.Windows.Forms.SaveFileDialog
         SD = New SaveFileDialog

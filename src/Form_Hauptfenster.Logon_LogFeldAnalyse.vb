@@ -38,8 +38,8 @@ Partial Public Class Form_Hauptfenster
 
         ' Builds the marker list in order: the HTloginIstOkD entries, then the user name, then the
         ' HTloginIstOkE entries, then HTloginStartIstOk. The first marker found ends the search.
-        Dim LL As String() = Split(HTloginIstOkD, ",")
-        For Each Element As String In LL
+        Dim IstOkD As String() = Split(HTloginIstOkD, ",")
+        For Each Element As String In IstOkD
             LogOnEingabeString.Add(Element)
         Next
 
@@ -47,8 +47,8 @@ Partial Public Class Form_Hauptfenster
         ' The trimmed, lowercased user name becomes a marker of its own, so any page that shows
         ' the user name counts as signed in.
         If TXT_User.Text.Trim <> "" Then LogOnEingabeString.Add(TXT_User.Text.Trim.ToLower)
-        Dim EE As String() = Split(HTloginIstOkE, ",")
-        For Each Element As String In EE
+        Dim IstOkE As String() = Split(HTloginIstOkE, ",")
+        For Each Element As String In IstOkE
             LogOnEingabeString.Add(Element)
         Next
 
@@ -122,12 +122,12 @@ Partial Public Class Form_Hauptfenster
         If LogLevel.LogTB Then writeLog(LogFile, "*** Logfeldanalyse gestartet")
 
         Dim ElementForm As HtmlElement = Browser.Document.Forms(0) 'Erstmal Feldform raussuchen
-        Dim TBrez As Integer
+        Dim TBFelder As Integer
         Dim elementCollection, elementCollection2, elementCollection3 As HtmlElementCollection
         ' Every check below ends with End. End stops the process at once, so no form closing code
         ' runs after it.
         Try
-            TBrez = 0
+            TBFelder = 0
             elementCollection = Browser.Document.GetElementsByTagName("select")
             If LogLevel.LogTB Then writeLog(LogFile, "Suche Selectfelder")
             For Each sbutton As HtmlElement In elementCollection
@@ -140,7 +140,7 @@ Partial Public Class Form_Hauptfenster
                 ' it. One element can match several Idents and then counts more than once.
                 If elementName.Contains(HTlogDay.Ident.ToLower) Then 'Prü auf Tag Select Datum
                     If LogLevel.LogTB Then writeLog(LogFile, "---> " & elementName & " enthaelt " & HTlogDay.Ident.ToLower)
-                    TBrez = TBrez + 1
+                    TBFelder = TBFelder + 1
                     ' Only the day select sets LogChangeDetect. This flag decides which field
                     ' counts are expected in both checks that follow.
                     LogChangeDetect = True
@@ -161,7 +161,7 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogTB Then writeLog(LogFile, "pruefe Monat")
                 If elementName.Contains(HTlogMonth.Ident.ToLower) Then 'Prüf auf Monat Select Datum
                     If LogLevel.LogTB Then writeLog(LogFile, "---> " & elementName & " enthaelt " & HTlogMonth.Ident.ToLower)
-                    TBrez = TBrez + 1
+                    TBFelder = TBFelder + 1
                     If elementName <> HTlogMonth.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogMonth.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogMonth.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
@@ -174,7 +174,7 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogTB Then writeLog(LogFile, "pruefe Jahr")
                 If elementName.Contains(HTlogYear.Ident.ToLower) Then 'Prüf auf Jahr Select Datum
                     If LogLevel.LogTB Then writeLog(LogFile, "---> " & elementName & " enthaelt " & HTlogYear.Ident.ToLower)
-                    TBrez = TBrez + 1
+                    TBFelder = TBFelder + 1
                     If elementName <> HTlogYear.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogYear.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogYear.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
@@ -187,7 +187,7 @@ Partial Public Class Form_Hauptfenster
                 End If
                 If elementName.Contains(HTlogType.Ident.ToLower) Then 'Prüf auf Logtyp
                     If LogLevel.LogTB Then writeLog(LogFile, "---> " & elementName & " enthaelt " & HTlogType.Ident.ToLower)
-                    TBrez = TBrez + 1
+                    TBFelder = TBFelder + 1
                     If elementName <> HTlogType.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogType.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogType.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
@@ -200,21 +200,21 @@ Partial Public Class Form_Hauptfenster
             Next
             ' Without a day select, exactly one select must match, for example only the log type.
             ' With a day select, four must match: day, month, year and type.
-            If TBrez <> 1 And LogChangeDetect = False Then 'Fehler TB altes drei Felder ohne Date
+            If TBFelder <> 1 And LogChangeDetect = False Then 'Fehler TB altes drei Felder ohne Date
                 MsgBox(mainLoginError6 & vbNewLine & mainLoginError3, MsgBoxStyle.Critical, "Error")
                 If LogLevel.Log Then writeLog(LogFile, "Programmende TB altes drei Felder Datum")
                 End
             End If
-            If TBrez <> 4 And LogChangeDetect = True Then 'Fehler TB Feld Date
+            If TBFelder <> 4 And LogChangeDetect = True Then 'Fehler TB Feld Date
                 MsgBox(mainLoginError6 & vbNewLine & mainLoginError3, MsgBoxStyle.Critical, "Error")
                 If LogLevel.Log Then writeLog(LogFile, "Programmende TB Feld Datum")
                 End
             End If
 
             'suche Sendebutton Textarea und Date 
-            TBrez = 0
+            TBFelder = 0
             If LogLevel.LogTB Then writeLog(LogFile, "Suche Inputfelder")
-            ' TBrez was reset to zero, so this count covers input fields only. It includes the
+            ' TBFelder was reset to zero, so this count covers input fields only. It includes the
             ' date, code, encrypt and both send-button Idents.
             elementCollection2 = Browser.Document.GetElementsByTagName("input")
             For Each sbutton As HtmlElement In elementCollection2
@@ -223,7 +223,7 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogTB Then writeLog(LogFile, "pruefe Datum neu")
                 If elementName.Contains(HTlogDate.Ident.ToLower) Then 'Prü auf Date
                     If LogLevel.LogTB Then writeLog(LogFile, "---> " & elementName & " enthaelt " & HTlogDate.Ident.ToLower)
-                    TBrez = TBrez + 1
+                    TBFelder = TBFelder + 1
                     If elementName <> HTlogDate.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogDate.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogDate.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
@@ -234,7 +234,7 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogTB Then writeLog(LogFile, "pruefe TB Code")
                 If elementName.Contains(HTlogCode.Ident.ToLower) Then 'Prüf auf TB Code
                     If LogLevel.LogTB Then writeLog(LogFile, "---> " & elementName & " enthaelt " & HTlogCode.Ident.ToLower)
-                    TBrez = TBrez + 1
+                    TBFelder = TBFelder + 1
                     If elementName <> HTlogCode.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogCode.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogCode.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
@@ -245,7 +245,7 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogTB Then writeLog(LogFile, "pruefe Encrypt")
                 If elementName.Contains(HTlogEncrypt.Ident.ToLower) Then 'Prüf auf Encryption
                     If LogLevel.LogTB Then writeLog(LogFile, "---> " & elementName & " enthaelt " & HTlogEncrypt.Ident.ToLower)
-                    TBrez = TBrez + 1
+                    TBFelder = TBFelder + 1
                     If elementName <> HTlogEncrypt.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogEncrypt.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogEncrypt.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
@@ -256,7 +256,7 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogTB Then writeLog(LogFile, "pruefe Senden Button 1")
                 If elementName.Contains(HTlogButton.Ident.ToLower) Then 'Prüf auf Sendebutton 1
                     If LogLevel.LogTB Then writeLog(LogFile, "---> " & elementName & " enthaelt " & HTlogButton.Ident.ToLower)
-                    TBrez = TBrez + 1
+                    TBFelder = TBFelder + 1
                     If elementName <> HTlogButton.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogButton.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogButton.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
@@ -267,7 +267,7 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogTB Then writeLog(LogFile, "pruefe Senden Button 2")
                 If elementName.Contains(HTlogButton2.Ident.ToLower) Then 'Prüf auf Sendebutton 2
                     If LogLevel.LogTB Then writeLog(LogFile, "---> " & elementName & " enthaelt " & HTlogButton2.Ident.ToLower)
-                    TBrez = TBrez + 1
+                    TBFelder = TBFelder + 1
                     If elementName <> HTlogButton2.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogButton2.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogButton2.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
@@ -277,20 +277,20 @@ Partial Public Class Form_Hauptfenster
             Next
             ' The expected input count depends on the select result: 4 when no day select was
             ' found, and 3 when one was found.
-            If TBrez <> 4 And LogChangeDetect = False Then 'Fehler TB Input Felder neues Datum
+            If TBFelder <> 4 And LogChangeDetect = False Then 'Fehler TB Input Felder neues Datum
                 MsgBox(mainLoginError2 & vbNewLine & mainLoginError3, MsgBoxStyle.Critical, mainLoginError4)
                 If LogLevel.Log Then writeLog(LogFile, "Programmende TB Input Felder neues Datum")
                 End
             End If
-            If TBrez <> 3 And LogChangeDetect = True Then 'Fehler TB Input Felder ohne Date
+            If TBFelder <> 3 And LogChangeDetect = True Then 'Fehler TB Input Felder ohne Date
                 MsgBox(mainLoginError2 & vbNewLine & mainLoginError3, MsgBoxStyle.Critical, mainLoginError4)
                 If LogLevel.Log Then writeLog(LogFile, "Programmende TB Input Felder altes Datum")
                 End
             End If
 
             'suche Loginfeld Textarea 
-            TBrez = 0
-            ' TBrez was reset to zero again. Exactly one textarea must match the log text Ident,
+            TBFelder = 0
+            ' TBFelder was reset to zero again. Exactly one textarea must match the log text Ident,
             ' and zero or more than one ends the program.
             elementCollection3 = Browser.Document.GetElementsByTagName("textarea")
             If LogLevel.LogTB Then writeLog(LogFile, "Suche Textfelder")
@@ -300,7 +300,7 @@ Partial Public Class Form_Hauptfenster
                 If LogLevel.LogTB Then writeLog(LogFile, "pruefe loginfo")
                 If elementName.Contains(HTlogText.Ident.ToLower) = True Then 'Prüf auf Loginfo Textarea  
                     If LogLevel.LogTB Then writeLog(LogFile, "---> " & elementName & " enthaelt " & HTlogText.Ident.ToLower)
-                    TBrez = TBrez + 1
+                    TBFelder = TBFelder + 1
                     If elementName <> HTlogText.Name.ToLower Then
                         MsgBox(mainLoginError1 & HTlogText.Name & " -> " & sbutton.GetAttribute("name"), MsgBoxStyle.Information, mainLoginError4)
                         HTlogText.Name = sbutton.GetAttribute("name") 'neue Namen uebernehmen
@@ -311,7 +311,7 @@ Partial Public Class Form_Hauptfenster
                     End If
                 End If
             Next
-            If TBrez <> 1 Then 'Fehler TB Textarea
+            If TBFelder <> 1 Then 'Fehler TB Textarea
                 MsgBox(mainLoginError5 & vbNewLine & mainLoginError3, MsgBoxStyle.Critical, "Error")
                 If LogLevel.Log Then writeLog(LogFile, "Programmende TB Textarea")
                 End

@@ -150,13 +150,13 @@ Partial Public Class Form_Hauptfenster
 
             If LogLevel.LogTB Then writeLog(LogFile, "Speichere TB in der Liste der bekannten TBs.")
 
-            Dim itmfoo As New ListViewItem(LCase(TXT_TB.Text))
-            itmfoo.SubItems.Add(goodurl)
+            Dim itmTB As New ListViewItem(LCase(TXT_TB.Text))
+            itmTB.SubItems.Add(goodurl)
             ' The third column caches the part after "wid=", so "…?wid=7a" stores "7a". Without
             ' "wid=", InStr is 0 and the value becomes the URL from its fourth character on.
-            itmfoo.SubItems.Add(Mid(goodurl, InStr(goodurl, "wid=") + 4))
+            itmTB.SubItems.Add(Mid(goodurl, InStr(goodurl, "wid=") + 4))
 
-            If goodurl <> "" Then lv_item_url.Items.Add(itmfoo)
+            If goodurl <> "" Then lv_item_url.Items.Add(itmTB)
 
             defaulturl = Mid(goodurl, InStr(goodurl, "wid=") + 4)
         End If
@@ -466,20 +466,20 @@ Partial Public Class Form_Hauptfenster
 
                 If LogLevel.LogGC Then writeLog(LogFile, "Suche Senden Button")
                 Try
-                    Dim ausgabe As Boolean = False
+                    Dim gefunden As Boolean = False
                     ' Every element whose attribute equals HTlogButton.Name is invoked, not just
-                    ' the first one. ausgabe records whether at least one was found.
-                    For Each cntHTMLHolder As HtmlElement In instance.Document.GetElementsByTagName(HTlogButton.Typ)
+                    ' the first one. gefunden records whether at least one was found.
+                    For Each element As HtmlElement In instance.Document.GetElementsByTagName(HTlogButton.Typ)
 
-                        If LogLevel.LogGC Then writeLog(LogFile, "gefunden " + cntHTMLHolder.GetAttribute(HTlogButton.AttributName))
-                        If cntHTMLHolder.GetAttribute(HTlogButton.AttributName).Equals(HTlogButton.Name) Then
+                        If LogLevel.LogGC Then writeLog(LogFile, "gefunden " + element.GetAttribute(HTlogButton.AttributName))
+                        If element.GetAttribute(HTlogButton.AttributName).Equals(HTlogButton.Name) Then
                             If LogLevel.LogGC Then writeLog(LogFile, "Button gefunden")
-                            cntHTMLHolder.InvokeMember(HTlogButton.Value)
-                            ausgabe = True
+                            element.InvokeMember(HTlogButton.Value)
+                            gefunden = True
                             If LogLevel.LogGC Then writeLog(LogFile, "gesendet")
                         End If
                     Next
-                    If ausgabe = False Then
+                    If gefunden = False Then
                         If Batch = False Then
                             MsgBox(mainLogError6 + HTlogButton.Name + mainLogError2 + vbNewLine + mainLogError3, MsgBoxStyle.Critical, mainError4)
                             If LogLevel.Log Then writeLog(LogFile, "Programmende TB Button nicht gefunden")

@@ -8,7 +8,7 @@ Public NotInheritable Class Form_Intro
 
 
   Private Sub Splash_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-    Dim obj As New Modul_INI_Datei.INIDatei
+    Dim ini As New Modul_INI_Datei.INIDatei
     Dim PVL As String = ""
 
     Dim PVW As String = ""
@@ -131,15 +131,15 @@ Public NotInheritable Class Form_Intro
 
     ' Installierte Serverversion lesen
     If My.Computer.FileSystem.FileExists(serverFile) Then
-      obj.Pfad = serverFile
-      SVL = String.Format("{0:000}", Val(obj.WertLesen("version", "Version")))
+      ini.Pfad = serverFile
+      SVL = String.Format("{0:000}", Val(ini.WertLesen("version", "Version")))
       lbl_server.Text = System.String.Concat("Serverdateiversion ", String.Format("{0:000}", Val(SVL)))
     End If
 
     ' Installierte Languageversion lesen
     If My.Computer.FileSystem.FileExists(LanguageFile) Then
-      obj.Pfad = languageFile
-      LVL = String.Format("{0:000}", Val(obj.WertLesen("version", "Version")))
+      ini.Pfad = languageFile
+      LVL = String.Format("{0:000}", Val(ini.WertLesen("version", "Version")))
       lbl_language.Text = System.String.Concat("Languagedateiversion ", String.Format("{0:000}", Val(LVL)))
     End If
 
@@ -204,42 +204,42 @@ Public NotInheritable Class Form_Intro
     End If
 
     If LogLevel.LogUpdate Then writeLog(LogFile, "Version.ini heruntergeladen")
-    obj.Pfad = serverFile
+    ini.Pfad = serverFile
     ' Nur die aktuelle Programmversion lesen
-    PVW = obj.WertLesen("net", "version")
-    SVW = obj.WertLesen("net", "server")
-    LVW = obj.WertLesen("net", "language")
-    Verbindlichkeit = obj.WertLesen("net", "verbindlich")
-    urlUmleitung = obj.WertLesen("net", "url")
+    PVW = ini.WertLesen("net", "version")
+    SVW = ini.WertLesen("net", "server")
+    LVW = ini.WertLesen("net", "language")
+    Verbindlichkeit = ini.WertLesen("net", "verbindlich")
+    urlUmleitung = ini.WertLesen("net", "url")
     If LogLevel.LogUpdate Then writeLog(LogFile, "PVW = " & PVW)
     If LogLevel.LogUpdate Then writeLog(LogFile, "SVW = " & SVW)
     If LogLevel.LogUpdate Then writeLog(LogFile, "LVW = " & LVW)
 
-    Dim pmsgnr As Integer = CInt(Val(obj.WertLesen("net", "pmsg")))
+    Dim pmsgnr As Integer = CInt(Val(ini.WertLesen("net", "pmsg")))
     Dim zaehler As Integer
 
     'Meldungen testen und ggf Anzeigen
     For zaehler = 1 To pmsgnr
       'permanente Meldung anzeigen
-      MsgBox(obj.WertLesen("net", "pmsg" & CStr(zaehler)), CType(MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, MsgBoxStyle), "Info")
+      MsgBox(ini.WertLesen("net", "pmsg" & CStr(zaehler)), CType(MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, MsgBoxStyle), "Info")
     Next
     If LogLevel.LogUpdate Then writeLog(LogFile, "Permanente Meldungen angezeigt")
 
-    Dim emsg As Integer = CInt(Val(obj.WertLesen("net", "emsg")))
+    Dim emsg As Integer = CInt(Val(ini.WertLesen("net", "emsg")))
     Dim i As Integer
     'Testen welche einmalige Meldung noch nicht angezeigt wurden
     For i = 1 To emsg
       Puffer = ""
       Puffer = Registry_Wert_lesen("HKCU", "Software\tblogger", "emsg" & CStr(i), False)
       emsgnr = Puffer
-      If emsgnr <> obj.WertLesen("net", "emsgnr" & CStr(i)) Then
-        Registry_Wert_schreiben("HKCU", "software\tblogger", "emsg" & CStr(i), obj.WertLesen("net", "emsgnr" & CStr(i)))
-        MsgBox(obj.WertLesen("net", "emsg" & CStr(i)), CType(MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, MsgBoxStyle), "Info")
+      If emsgnr <> ini.WertLesen("net", "emsgnr" & CStr(i)) Then
+        Registry_Wert_schreiben("HKCU", "software\tblogger", "emsg" & CStr(i), ini.WertLesen("net", "emsgnr" & CStr(i)))
+        MsgBox(ini.WertLesen("net", "emsg" & CStr(i)), CType(MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, MsgBoxStyle), "Info")
       End If
     Next
     If LogLevel.LogUpdate Then writeLog(LogFile, "Einmalige Meldungen angezeigt")
 
-    obj = Nothing
+    ini = Nothing
 
     If Not My.Computer.FileSystem.FileExists(appPath & "\nodel") Then
       'Nodel not exists
@@ -401,14 +401,12 @@ Public NotInheritable Class Form_Intro
     If LogLevel.LogUpdate Then writeLog(LogFile, "update.ini angelegt")
 
     Try
-      Dim temppfad As String
-      temppfad = appPath
-      Dim psiDemo3 As New System.Diagnostics.ProcessStartInfo( _
-             System.IO.Path.Combine(temppfad, "Update.exe"), _
-             temppfad)
-      psiDemo3.WorkingDirectory = System.IO.Path.GetDirectoryName(psiDemo3.FileName)
-      psiDemo3.WindowStyle = ProcessWindowStyle.Normal
-      Process.Start(psiDemo3)
+      Dim psiUpdate As New System.Diagnostics.ProcessStartInfo( _
+             System.IO.Path.Combine(appPath, "Update.exe"), _
+             appPath)
+      psiUpdate.WorkingDirectory = System.IO.Path.GetDirectoryName(psiUpdate.FileName)
+      psiUpdate.WindowStyle = ProcessWindowStyle.Normal
+      Process.Start(psiUpdate)
       If LogLevel.LogUpdate Then writeLog(LogFile, "Update.exe gestartet")
       If LogLevel.Log Then writeLog(LogFile, "Programmende Update.exe gestartet")
       'Beende die Anwendung
@@ -430,7 +428,7 @@ Public NotInheritable Class Form_Intro
     Hauptfenster_laden()
   End Sub
 
-  Private Sub TextBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Hinweis.Click
+  Private Sub txt_Hinweis_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Hinweis.Click
     Timer1.Enabled = False
     cmd_weiter.Visible = True
   End Sub
@@ -439,7 +437,7 @@ Public NotInheritable Class Form_Intro
     Hauptfenster_laden()
   End Sub
 
-  Private Sub TextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Hinweis.LostFocus
+  Private Sub txt_Hinweis_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_Hinweis.LostFocus
     If Timer1.Enabled = True Then
       Hauptfenster_laden()
     End If

@@ -12,7 +12,7 @@ Module Modul_Listview_io
 	''' <param name="DataFile">Die Datei, die die Daten speichern soll.</param>
 	''' <returns>True, falls die Daten erfolgreich gespeichert wurden, ansonsten False.</returns>
 	Public Function lvw_SaveData(ByVal lvw As ListView, ByVal DataFile As String) As Boolean
-		Dim sr As StreamWriter = Nothing
+		Dim sw As StreamWriter = Nothing
 		Dim ret As Boolean = False
 		Try
 			Dim colcount As Integer = lvw.Columns.Count
@@ -31,14 +31,14 @@ Module Modul_Listview_io
 			' The whole text is built before the file is opened, so an exception while reading the
 			' items leaves an existing file untouched and returns False. Encoding.Default has to
 			' match the reader.
-			sr = New StreamWriter(DataFile, False, System.Text.Encoding.Default) 'Und speichern
-			sr.Write(text.ToString)
-			sr.Flush()
+			sw = New StreamWriter(DataFile, False, System.Text.Encoding.Default) 'Und speichern
+			sw.Write(text.ToString)
+			sw.Flush()
 			ret = True
 		Catch ex As Exception
 
 		Finally
-			If Not IsNothing(sr) Then sr.Close()
+			If Not IsNothing(sw) Then sw.Close()
 		End Try
 		lvw_SaveData = ret
 	End Function 'lvw_SaveData
@@ -76,11 +76,11 @@ Module Modul_Listview_io
 						' ignored.
 						ReDim Preserve cells(colcount - 1)
 					End If
-					Dim ve = lvw.Items.Add(cells(0)) 'erste Spalte einfügen
+					Dim itm = lvw.Items.Add(cells(0)) 'erste Spalte einfügen
 					For e As Integer = 1 To colcount - 1 'Die weiteren Spalten
-						ve.SubItems.Add(cells(e)) 'Text hinzufügen
+						itm.SubItems.Add(cells(e)) 'Text hinzufügen
 					Next
-					ve = Nothing
+					itm = Nothing
 				End If
 			Next
 			lvw.EndUpdate()

@@ -1,25 +1,25 @@
 Imports Microsoft.Win32
 Module Module_Registry
 
-    '@ Registry Regedit Programmeinstellungen
+    '@ Schluessel Regedit Programmeinstellungen
     ' neu
     Public Sub Registry_Zweig_anlegen(ByVal Stamm As String, ByVal Pfad As String, ByVal Name As String)
         ' Stamm must be "HKLM" or "HKCU"; any other value does nothing. If Pfad does not exist,
         ' OpenSubKey returns Nothing and the next line throws to the caller. CreateSubKey just
         ' opens Name if it already exists.
-        Dim Registry As RegistryKey
+        Dim Schluessel As RegistryKey
 
         Select Case Stamm     ' Welcher Stammverzeichnis
             Case "HKLM"
-                Registry = Microsoft.Win32.Registry.LocalMachine
-                Registry = Registry.OpenSubKey(Pfad & "\", True)
-                Registry.CreateSubKey(Name)
-                Registry.Close()
+                Schluessel = Registry.LocalMachine
+                Schluessel = Schluessel.OpenSubKey(Pfad & "\", True)
+                Schluessel.CreateSubKey(Name)
+                Schluessel.Close()
             Case "HKCU"
-                Registry = Microsoft.Win32.Registry.CurrentUser
-                Registry = Registry.OpenSubKey(Pfad & "\", True)
-                Registry.CreateSubKey(Name)
-                Registry.Close()
+                Schluessel = Registry.CurrentUser
+                Schluessel = Schluessel.OpenSubKey(Pfad & "\", True)
+                Schluessel.CreateSubKey(Name)
+                Schluessel.Close()
         End Select
     End Sub
 
@@ -27,20 +27,20 @@ Module Module_Registry
     Public Sub Registry_Zweig_loeschen(ByVal Stamm As String, ByVal Pfad As String, ByVal Name As String)
         ' DeleteSubKey throws if Name is missing or still has subkeys. As above, a missing Pfad
         ' throws and other roots are ignored.
-        Dim Registry As RegistryKey
+        Dim Schluessel As RegistryKey
 
 
         Select Case Stamm     ' Welcher Stammverzeichnis
             Case "HKLM"
-                Registry = Microsoft.Win32.Registry.LocalMachine
-                Registry = Registry.OpenSubKey(Pfad & "\", True)
-                Registry.DeleteSubKey(Name)
-                Registry.Close()
+                Schluessel = Registry.LocalMachine
+                Schluessel = Schluessel.OpenSubKey(Pfad & "\", True)
+                Schluessel.DeleteSubKey(Name)
+                Schluessel.Close()
             Case "HKCU"
-                Registry = Microsoft.Win32.Registry.CurrentUser
-                Registry = Registry.OpenSubKey(Pfad & "\", True)
-                Registry.DeleteSubKey(Name)
-                Registry.Close()
+                Schluessel = Registry.CurrentUser
+                Schluessel = Schluessel.OpenSubKey(Pfad & "\", True)
+                Schluessel.DeleteSubKey(Name)
+                Schluessel.Close()
         End Select
     End Sub
 
@@ -50,32 +50,32 @@ Module Module_Registry
         ' the key read-only; a writable open under HKLM usually needs administrator rights and
         ' without them ends in "".
         Dim wert As String = ""
-        Dim Registry As RegistryKey
+        Dim Schluessel As RegistryKey
 
         Try
             Select Case Stamm     ' Welcher Stammverzeichnis
                 Case "HKLM"
                     If RO = True Then
-                        Registry = Microsoft.Win32.Registry.LocalMachine
-                        Registry = Registry.OpenSubKey(Pfad & "\")
+                        Schluessel = Registry.LocalMachine
+                        Schluessel = Schluessel.OpenSubKey(Pfad & "\")
                     Else
-                        Registry = Microsoft.Win32.Registry.LocalMachine
-                        Registry = Registry.OpenSubKey(Pfad & "\", True)
+                        Schluessel = Registry.LocalMachine
+                        Schluessel = Schluessel.OpenSubKey(Pfad & "\", True)
                     End If
                     ' GetValue returns an Object; a DWORD 5 arrives as "5", and a value that
                     ' cannot become a String is caught and gives "".
-                    wert = Registry.GetValue(Name, "")
-                    Registry.Close()
+                    wert = Schluessel.GetValue(Name, "")
+                    Schluessel.Close()
                 Case "HKCU"
                     If RO = True Then
-                        Registry = Microsoft.Win32.Registry.CurrentUser
-                        Registry = Registry.OpenSubKey(Pfad & "\")
+                        Schluessel = Registry.CurrentUser
+                        Schluessel = Schluessel.OpenSubKey(Pfad & "\")
                     Else
-                        Registry = Microsoft.Win32.Registry.CurrentUser
-                        Registry = Registry.OpenSubKey(Pfad & "\", True)
+                        Schluessel = Registry.CurrentUser
+                        Schluessel = Schluessel.OpenSubKey(Pfad & "\", True)
                     End If
-                    wert = Registry.GetValue(Name, "")
-                    Registry.Close()
+                    wert = Schluessel.GetValue(Name, "")
+                    Schluessel.Close()
             End Select
         Catch e As Exception
 
@@ -89,42 +89,42 @@ Module Module_Registry
         ' under HKLM needs administrator rights; errors reach the caller. Flush writes it through at
         ' once: Mono's registry keeps a closed key's change in memory for seconds, and the next open
         ' reads the file without it.
-        Dim Registry As RegistryKey
+        Dim Schluessel As RegistryKey
 
         Select Case Stamm     ' Welcher Stammverzeichnis
             Case "HKLM"
-                Registry = Microsoft.Win32.Registry.LocalMachine
-                Registry = Registry.OpenSubKey(Pfad & "\", True)
-                Registry.SetValue(Name, Wert)
-                Registry.Flush()
-                Registry.Close()
+                Schluessel = Registry.LocalMachine
+                Schluessel = Schluessel.OpenSubKey(Pfad & "\", True)
+                Schluessel.SetValue(Name, Wert)
+                Schluessel.Flush()
+                Schluessel.Close()
             Case "HKCU"
-                Registry = Microsoft.Win32.Registry.CurrentUser
-                Registry = Registry.OpenSubKey(Pfad & "\", True)
-                Registry.SetValue(Name, Wert)
-                Registry.Flush()
-                Registry.Close()
+                Schluessel = Registry.CurrentUser
+                Schluessel = Schluessel.OpenSubKey(Pfad & "\", True)
+                Schluessel.SetValue(Name, Wert)
+                Schluessel.Flush()
+                Schluessel.Close()
         End Select
     End Sub
 
     ' löschen
     Public Sub Registry_Wert_loeschen(ByVal Stamm As String, ByVal Pfad As String, ByVal Name As String)
         ' DeleteValue throws if Name does not exist under Pfad.
-        Dim Registry As RegistryKey
+        Dim Schluessel As RegistryKey
 
         Select Case Stamm     ' Welcher Stammverzeichnis
             Case "HKLM"
-                Registry = Microsoft.Win32.Registry.LocalMachine
-                Registry = Registry.OpenSubKey(Pfad & "\", True)
-                Registry.DeleteValue(Name)
-                Registry.Flush()
-                Registry.Close()
+                Schluessel = Registry.LocalMachine
+                Schluessel = Schluessel.OpenSubKey(Pfad & "\", True)
+                Schluessel.DeleteValue(Name)
+                Schluessel.Flush()
+                Schluessel.Close()
             Case "HKCU"
-                Registry = Microsoft.Win32.Registry.CurrentUser
-                Registry = Registry.OpenSubKey(Pfad & "\", True)
-                Registry.DeleteValue(Name)
-                Registry.Flush()
-                Registry.Close()
+                Schluessel = Registry.CurrentUser
+                Schluessel = Schluessel.OpenSubKey(Pfad & "\", True)
+                Schluessel.DeleteValue(Name)
+                Schluessel.Flush()
+                Schluessel.Close()
         End Select
     End Sub
 End Module

@@ -47,7 +47,7 @@ Public Module ListTests
     Public Sub CacheListIsEditedSavedLoadedAndRunAsBatch()
         Dim main = App.SignedIn()
         main.tab_controll_TB_C.SelectedTab = main.GC
-        CallPrivate(main, "TabControl1_Click", main.tab_controll_TB_C, EventArgs.Empty)
+        CallPrivate(main, "tab_controll_TB_C_Click", main.tab_controll_TB_C, EventArgs.Empty)
         Check(main.Mnu_laden_c.Enabled And Not main.Mnu_Laden.Enabled And main.Mnu_Black_bearbeiten_C.Enabled, "the cache menus on the cache tab")
         For Each entry In {"GC1ABC GC9ZZZ", "GC2DEF|Mühle#gut"}
             main.CacheName.Text = entry

@@ -28,7 +28,7 @@ Public Module StartTests
         WaitFor(Function() Forms.Form_Intro.Timer1.Enabled, "the intro")
         Check(Shown.Contains("Lokal"), "the local version.ini read")
         Forms.Form_Intro.txt_Hinweis.Focus()
-        CallPrivate(Forms.Form_Intro, "TextBox1_Click", Nothing, EventArgs.Empty)
+        CallPrivate(Forms.Form_Intro, "txt_Hinweis_Click", Nothing, EventArgs.Empty)
         Check(Forms.Form_Intro.cmd_weiter.Visible And Not Forms.Form_Intro.Timer1.Enabled, "the intro stopped")
         Forms.Form_Intro.cmd_weiter.PerformClick()
         WaitFor(Function() Forms.Form_Hauptfenster.Visible AndAlso Forms.Form_Hauptfenster.Status.Text = mainStatus3, "the main window")

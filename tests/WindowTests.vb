@@ -82,10 +82,10 @@ Public Module WindowTests
         Check(main.chk_Nummer.Checked And main.chk_Nummer_c.Checked, "the counter boxes restored")
         main.Nummer.Value = 1
         main.tab_controll_TB_C.SelectedTab = main.GC
-        CallPrivate(main, "TabControl1_Click", main.tab_controll_TB_C, EventArgs.Empty)
+        CallPrivate(main, "tab_controll_TB_C_Click", main.tab_controll_TB_C, EventArgs.Empty)
         Check(Not main.Mnu_Laden.Enabled And main.Mnu_laden_c.Enabled, "the cache menus")
         main.tab_controll_TB_C.SelectedTab = main.TB
-        CallPrivate(main, "TabControl1_Click", main.tab_controll_TB_C, EventArgs.Empty)
+        CallPrivate(main, "tab_controll_TB_C_Click", main.tab_controll_TB_C, EventArgs.Empty)
         Check(main.Mnu_Laden.Enabled And Not main.Mnu_laden_c.Enabled And main.Mnu_Black_bearbeiten.Enabled, "the trackable menus")
         main.opt_std.Checked = True
         Check(main.TBliste.Width < 100, "the narrow list")
