@@ -20,8 +20,8 @@ Public NotInheritable Class Form_Intro
     Dim emsgnr As String = ""
 
     'keine aussergwöhnlichen ausgaben vor der splashscreen
-    appPath = System.Environment.GetEnvironmentVariable("appdata") & "\tb-logger"
-    prgPath = System.Windows.Forms.Application.StartupPath
+    AppPath = System.Environment.GetEnvironmentVariable("appdata") & "\tb-logger"
+    PrgPath = System.Windows.Forms.Application.StartupPath
 
     ServerPath = "http://tb-logger.example/"
     ServerUpdatePath = "http://update.example/"
@@ -29,9 +29,9 @@ Public NotInheritable Class Form_Intro
     Registry_Zweig_anlegen("HKCU", "Software", "tblogger")
 
     'Appdata Verzeichnis checken und ggf anlegen
-    If Not System.IO.Directory.Exists(appPath) Then
+    If Not System.IO.Directory.Exists(AppPath) Then
       'Existiert nicht und wird deshalb angelegt
-      System.IO.Directory.CreateDirectory(appPath)
+      System.IO.Directory.CreateDirectory(AppPath)
     End If
 
     'Loglevel aus der Reg auslesen oder anlegen
@@ -65,8 +65,8 @@ Public NotInheritable Class Form_Intro
     If Puffer = "" Then Puffer = "false"
     LogLevel.LogGC = CBool(Puffer)
 
-    LogPath = System.Environment.GetEnvironmentVariable("appdata") & "\tb-logger"
-    LogFile = LogPath & "\tb-logger." & Now.Year.ToString & "." & Now.Month.ToString & "." & Now.Day.ToString & ".log"
+    Logpath = System.Environment.GetEnvironmentVariable("appdata") & "\tb-logger"
+    LogFile = Logpath & "\tb-logger." & Now.Year.ToString & "." & Now.Month.ToString & "." & Now.Day.ToString & ".log"
 
     If LogLevel.Log Then
       writeLog(LogFile, "Programmstart")
@@ -122,23 +122,23 @@ Public NotInheritable Class Form_Intro
     ' Text des Versionsabschnitts festlegen.
     Version.Text = "Programmversion " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision
 
-    serverFile = System.String.Concat(AppPath, "\server.ini")
-    languageFile = System.String.Concat(AppPath, "\language.ini")
+    ServerFile = System.String.Concat(AppPath, "\server.ini")
+    LanguageFile = System.String.Concat(AppPath, "\language.ini")
 
     'Version umwandlunge für typgerechtem Vergleich
     PVL = String.Format("{0:000}.{1:000}.{2:000}", My.Application.Info.Version.Major, My.Application.Info.Version.Minor, My.Application.Info.Version.Revision)
     Programmversion = "TB-Logger " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision
 
     ' Installierte Serverversion lesen
-    If My.Computer.FileSystem.FileExists(serverFile) Then
-      ini.Pfad = serverFile
+    If My.Computer.FileSystem.FileExists(ServerFile) Then
+      ini.Pfad = ServerFile
       SVL = String.Format("{0:000}", Val(ini.WertLesen("version", "Version")))
       lbl_server.Text = System.String.Concat("Serverdateiversion ", String.Format("{0:000}", Val(SVL)))
     End If
 
     ' Installierte Languageversion lesen
     If My.Computer.FileSystem.FileExists(LanguageFile) Then
-      ini.Pfad = languageFile
+      ini.Pfad = LanguageFile
       LVL = String.Format("{0:000}", Val(ini.WertLesen("version", "Version")))
       lbl_language.Text = System.String.Concat("Languagedateiversion ", String.Format("{0:000}", Val(LVL)))
     End If
@@ -164,7 +164,7 @@ Public NotInheritable Class Form_Intro
     End If
 
     'Languagedatei lesen
-    If My.Computer.FileSystem.FileExists(languageFile) Then
+    If My.Computer.FileSystem.FileExists(LanguageFile) Then
 
       setLanguage()
       If LogLevel.LogUpdate Then writeLog(LogFile, "Sprache geladen")
@@ -183,13 +183,13 @@ Public NotInheritable Class Form_Intro
     'Begin der Versionsdownloads
     'Wenn Nodl exists dann keinen Download vornehmen
     'ggf. die alte verison löschen und dann laden
-    serverFile = System.String.Concat(AppPath, "\version.ini")
+    ServerFile = System.String.Concat(AppPath, "\version.ini")
     If Not My.Computer.FileSystem.FileExists(AppPath & "\nodl") Then
       'Nodl not exists
 
-      If My.Computer.FileSystem.FileExists(serverFile) Then
+      If My.Computer.FileSystem.FileExists(ServerFile) Then
         ' Version.ini löschen wenn sie noch im Verzeichnis existiert
-        My.Computer.FileSystem.DeleteFile(serverFile)
+        My.Computer.FileSystem.DeleteFile(ServerFile)
       End If
 
       DownloadOk = False
@@ -204,7 +204,7 @@ Public NotInheritable Class Form_Intro
     End If
 
     If LogLevel.LogUpdate Then writeLog(LogFile, "Version.ini heruntergeladen")
-    ini.Pfad = serverFile
+    ini.Pfad = ServerFile
     ' Nur die aktuelle Programmversion lesen
     PVW = ini.WertLesen("net", "version")
     SVW = ini.WertLesen("net", "server")
@@ -241,11 +241,11 @@ Public NotInheritable Class Form_Intro
 
     ini = Nothing
 
-    If Not My.Computer.FileSystem.FileExists(appPath & "\nodel") Then
+    If Not My.Computer.FileSystem.FileExists(AppPath & "\nodel") Then
       'Nodel not exists
-      If My.Computer.FileSystem.FileExists(serverFile) Then
+      If My.Computer.FileSystem.FileExists(ServerFile) Then
         ' Version.ini löschen wenn sie noch im Verzeichnis existiert
-        My.Computer.FileSystem.DeleteFile(serverFile)
+        My.Computer.FileSystem.DeleteFile(ServerFile)
         If LogLevel.LogUpdate Then writeLog(LogFile, "version.ini geloescht")
       End If
     Else 'Nodel exists
@@ -322,9 +322,9 @@ Public NotInheritable Class Form_Intro
       answer = MsgBox(splashNeueVersion1 & "Server.ini" & splashNeueVersion2 & vbCrLf & splashDownload, CType(MsgBoxStyle.Information Or MsgBoxStyle.YesNo, MsgBoxStyle), "Info")
       If answer = vbYes Then
         ' Server.ini löschen wenn sie noch im Verzeichnis existiert
-        serverFile = System.String.Concat(AppPath, "\server.ini")
-        If My.Computer.FileSystem.FileExists(serverFile) Then
-          My.Computer.FileSystem.DeleteFile(serverFile)
+        ServerFile = System.String.Concat(AppPath, "\server.ini")
+        If My.Computer.FileSystem.FileExists(ServerFile) Then
+          My.Computer.FileSystem.DeleteFile(ServerFile)
           If LogLevel.LogUpdate Then writeLog(LogFile, "alte Server.ini geloescht")
         End If
       Else
@@ -340,9 +340,9 @@ Public NotInheritable Class Form_Intro
 
       If answer = vbYes Then
         ' Language.ini löschen wenn sie noch im Verzeichnis existiert
-        languageFile = System.String.Concat(AppPath, "\language.ini")
-        If My.Computer.FileSystem.FileExists(languageFile) Then
-          My.Computer.FileSystem.DeleteFile(languageFile)
+        LanguageFile = System.String.Concat(AppPath, "\language.ini")
+        If My.Computer.FileSystem.FileExists(LanguageFile) Then
+          My.Computer.FileSystem.DeleteFile(LanguageFile)
           If LogLevel.LogUpdate Then writeLog(LogFile, "alte language.ini geloescht")
         End If
       Else
@@ -350,9 +350,9 @@ Public NotInheritable Class Form_Intro
       End If
     End If
 
-    If My.Computer.FileSystem.FileExists(appPath & "\" & "Update.exe") Then
+    If My.Computer.FileSystem.FileExists(AppPath & "\" & "Update.exe") Then
       ' alte Update.exe löschen wenn noch vorhanden
-      My.Computer.FileSystem.DeleteFile(appPath & "\Update.exe")
+      My.Computer.FileSystem.DeleteFile(AppPath & "\Update.exe")
       If LogLevel.LogUpdate Then writeLog(LogFile, "alte Update.exe geloescht")
     End If
 
@@ -363,9 +363,9 @@ Public NotInheritable Class Form_Intro
 
   Private Sub call_update(ByVal neueDatei As String, ByVal alteDatei As String, ByVal pvl As String, ByVal pvw As String)
     'laden der Updatedatei
-    If My.Computer.FileSystem.FileExists(appPath & "\" & "Update.exe") Then
+    If My.Computer.FileSystem.FileExists(AppPath & "\" & "Update.exe") Then
       ' alte Update.exe löschen wenn noch vorhanden
-      My.Computer.FileSystem.DeleteFile(appPath & "\Update.exe")
+      My.Computer.FileSystem.DeleteFile(AppPath & "\Update.exe")
       If LogLevel.LogUpdate Then writeLog(LogFile, "alte Update.exe geloescht")
     End If
     Cursor = Cursors.WaitCursor
@@ -381,17 +381,17 @@ Public NotInheritable Class Form_Intro
     If LogLevel.LogUpdate Then writeLog(LogFile, "Update.exe heruntergeladen")
 
     'update.ini anlegen
-    If My.Computer.FileSystem.FileExists(appPath & "\" & "update.ini") Then
+    If My.Computer.FileSystem.FileExists(AppPath & "\" & "update.ini") Then
       ' update.ini löschen wenn sie noch im Verzeichnis existiert
-      My.Computer.FileSystem.DeleteFile(appPath & "\update.ini")
+      My.Computer.FileSystem.DeleteFile(AppPath & "\update.ini")
       If LogLevel.LogUpdate Then writeLog(LogFile, "bestehende update.ini geloescht")
     End If
 
     Dim datei As System.IO.StreamWriter
-    datei = New System.IO.StreamWriter(appPath & "\update.ini", False)
+    datei = New System.IO.StreamWriter(AppPath & "\update.ini", False)
     datei.WriteLine("[update]")
-    datei.WriteLine("AppPath= " & Chr(34) & appPath & Chr(34))
-    datei.WriteLine("PrgPath= " & Chr(34) & prgPath & Chr(34))
+    datei.WriteLine("AppPath= " & Chr(34) & AppPath & Chr(34))
+    datei.WriteLine("PrgPath= " & Chr(34) & PrgPath & Chr(34))
     datei.WriteLine("alteDatei= " & Chr(34) & alteDatei & Chr(34))
     datei.WriteLine("neueDatei= " & Chr(34) & neueDatei & Chr(34))
     datei.WriteLine("alteVersion= " & Chr(34) & pvl & Chr(34))
@@ -402,8 +402,8 @@ Public NotInheritable Class Form_Intro
 
     Try
       Dim psiUpdate As New System.Diagnostics.ProcessStartInfo( _
-             System.IO.Path.Combine(appPath, "Update.exe"), _
-             appPath)
+             System.IO.Path.Combine(AppPath, "Update.exe"), _
+             AppPath)
       psiUpdate.WorkingDirectory = System.IO.Path.GetDirectoryName(psiUpdate.FileName)
       psiUpdate.WindowStyle = ProcessWindowStyle.Normal
       Process.Start(psiUpdate)
@@ -413,7 +413,7 @@ Public NotInheritable Class Form_Intro
       End
 
     Catch ex As Exception
-      MsgBox(splashUpdate1 & vbCrLf & splashUpdate2 & appPath & "\Update.exe" & splashUpdate3 & vbCrLf & splashUpdate4 & vbCrLf & vbCrLf & splashUpdate5, MsgBoxStyle.Information, splashUpdate6)
+      MsgBox(splashUpdate1 & vbCrLf & splashUpdate2 & AppPath & "\Update.exe" & splashUpdate3 & vbCrLf & splashUpdate4 & vbCrLf & vbCrLf & splashUpdate5, MsgBoxStyle.Information, splashUpdate6)
       If LogLevel.LogUpdate Then writeLog(LogFile, "Fehler beim Start der Update.exe")
       'Beende die Anwendung
       End
