@@ -482,7 +482,6 @@ Partial Public Class Form_Hauptfenster
     End Sub
     Private Function Nav_To_Complete(ByVal Browser As WebBrowser, ByVal URL As String) As String
         Dim result As String = ""
-        Dim Rueckgabe As String
         With Browser
             Try
                 .Navigate(URL)
@@ -490,8 +489,7 @@ Partial Public Class Form_Hauptfenster
                 ' A failed Navigate returns "", the same value a page whose body could not be read
                 ' gives, so callers cannot tell the two apart.
                 MsgBox(mainNavMsg & vbNewLine & excep.Message, MsgBoxStyle.Exclamation)
-                Rueckgabe = ""
-                Return Rueckgabe
+                Return ""
             Finally
 
             End Try
@@ -508,10 +506,9 @@ Partial Public Class Form_Hauptfenster
                 End Try
 
             Loop Until value = WebBrowserReadyState.Complete Or result.Contains("</html>")
-            ' Holds the body markup from the final poll, or "" if reading it failed on that poll.
-            Rueckgabe = result
         End With
-        Return Rueckgabe
+        ' The body markup from the final poll, or "" if reading it failed on that poll.
+        Return result
 
     End Function
 

@@ -102,7 +102,7 @@ Partial Public Class Form_Hauptfenster
 
         Me.Status.Text = mainStatus28
         ' Wait before the page request, length taken from the Nummer control.
-        Sleep(Convert.ToInt32(Me.Nummer.Value))
+        Sleep(Me.Nummer.Value)
         If LogLevel.LogGC Then
             writeLog(LogFile, "Rufe Cacheseite auf")
         End If
@@ -226,7 +226,7 @@ Partial Public Class Form_Hauptfenster
 
         'Hole Cache Log Seite
         Me.Status.Text = mainStatus32
-        Sleep(Convert.ToInt32(Me.Nummer.Value))
+        Sleep(Me.Nummer.Value)
         If LogLevel.LogGC Then
             writeLog(LogFile, "rufe Logseite auf")
         End If
@@ -414,7 +414,7 @@ Partial Public Class Form_Hauptfenster
         If CHK_Debug_c.Checked = False Then
 
             Me.Status.Text = mainStatus33
-            Sleep(Convert.ToInt32(Me.Nummer.Value))
+            Sleep(Me.Nummer.Value)
             Try
                 found = False
                 ' Every element whose attribute equals the button name is invoked, not just the

@@ -502,8 +502,6 @@ Partial Public Class Form_Hauptfenster
                 For Each option1 In subOptions
                     If LogLevel.LogLogin Then writeLog(LogFile, option1.GetAttribute("value") & " gefunden " & option1.OuterHtml)
 
-                    Dim optionAttribut As String = option1.GetAttribute("value")
-
                     ' The first option marked as selected wins. Nothing is returned when no select
                     ' has this name or when none of its options is selected.
                     If option1.GetAttribute("selected") = "selected" Then

@@ -314,7 +314,7 @@ Partial Public Class Form_Hauptfenster
 
         If IsLogon Then
             ' Nummer.Value is the delay placed between successive requests to the site.
-            Sleep(CInt(Nummer.Value))
+            Sleep(Nummer.Value)
             Status.Text = mainStatus26
 
             webDateFormat = getHTdateFormat(instance, HTurlAccountPreferences, HTwebDateFormat)
@@ -338,7 +338,7 @@ Partial Public Class Form_Hauptfenster
 
 
             Status.Text = mainStatus2
-            Sleep(CInt(Nummer.Value))
+            Sleep(Nummer.Value)
             NavTo(instance, HTurlMy)
 
 

@@ -643,12 +643,10 @@ Partial Public Class Form_Hauptfenster
 
 
     Private Sub ZoomPage(ByVal wb As WebBrowser, ByVal Faktor As Integer)
-        Dim sError As String = mainZoomError
-
         ' The zoom factor must be between 10 and 1000 inclusive. A value outside that range throws
         ' to the caller, because it is checked before the Try.
         If Faktor < 10 Or Faktor > 1000 Then
-            Throw New Exception(sError)
+            Throw New Exception(mainZoomError)
         End If
 
         Try

@@ -440,9 +440,7 @@ Partial Public Class Form_Hauptfenster
             ' be written. The yes/no question then appears even during a batch.
             If logaction = "" Then
                 If LogLevel.LogTB Then writeLog(LogFile, "Aktion nicht gesetzt")
-                ' Puffer is reused here to hold the MsgBoxResult.
-                Puffer = MsgBox(mainLogError21, MsgBoxStyle.YesNo, mainLogError22)
-                If Puffer = MsgBoxResult.Yes Then
+                If MsgBox(mainLogError21, MsgBoxStyle.YesNo, mainLogError22) = MsgBoxResult.Yes Then
                     Call Feld_ausfuellen(instance, HTlogType, "19", False, "LogTB")
                     logaction = "grab it"
                 Else

@@ -70,7 +70,7 @@ Public NotInheritable Class Form_Intro
 
     If LogLevel.Log Then
       writeLog(LogFile, "Programmstart")
-      writeLog(LogFile, Environment.OSVersion.VersionString.ToString)
+      writeLog(LogFile, Environment.OSVersion.VersionString)
       writeLog(LogFile, getWMIInfo("OSArchitecture", "Win32_OperatingSystem"))
       Dim myBrowser As New System.Windows.Forms.WebBrowser
       writeLog(LogFile, "IE Version: " & myBrowser.Version.ToString)
@@ -221,7 +221,7 @@ Public NotInheritable Class Form_Intro
     'Meldungen testen und ggf Anzeigen
     For zaehler = 1 To pmsgnr
       'permanente Meldung anzeigen
-      MsgBox(ini.WertLesen("net", "pmsg" & CStr(zaehler)), CType(MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, MsgBoxStyle), "Info")
+      MsgBox(ini.WertLesen("net", "pmsg" & CStr(zaehler)), MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, "Info")
     Next
     If LogLevel.LogUpdate Then writeLog(LogFile, "Permanente Meldungen angezeigt")
 
@@ -234,7 +234,7 @@ Public NotInheritable Class Form_Intro
       emsgnr = Puffer
       If emsgnr <> ini.WertLesen("net", "emsgnr" & CStr(i)) Then
         Registry_Wert_schreiben("HKCU", "software\tblogger", "emsg" & CStr(i), ini.WertLesen("net", "emsgnr" & CStr(i)))
-        MsgBox(ini.WertLesen("net", "emsg" & CStr(i)), CType(MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, MsgBoxStyle), "Info")
+        MsgBox(ini.WertLesen("net", "emsg" & CStr(i)), MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, "Info")
       End If
     Next
     If LogLevel.LogUpdate Then writeLog(LogFile, "Einmalige Meldungen angezeigt")
@@ -291,7 +291,7 @@ Public NotInheritable Class Form_Intro
       Else 'Update ist verbindlich
         If LogLevel.LogUpdate Then writeLog(LogFile, "Update ist verbindlich")
 
-        answer = MsgBox(splashNeueVersion1 & "Programversion" & splashNeueVersion2 & vbCrLf & splashVerbindlich & vbCrLf & splashDownload, CType(MsgBoxStyle.Critical Or MsgBoxStyle.YesNo, MsgBoxStyle), "Info")
+        answer = MsgBox(splashNeueVersion1 & "Programversion" & splashNeueVersion2 & vbCrLf & splashVerbindlich & vbCrLf & splashDownload, MsgBoxStyle.Critical Or MsgBoxStyle.YesNo, "Info")
 
         If answer = vbYes Then
           ProgressBar1.Visible = True
@@ -319,7 +319,7 @@ Public NotInheritable Class Form_Intro
     If SVW > SVL Then
       If LogLevel.LogUpdate Then writeLog(LogFile, "SVW > SVL")
 
-      answer = MsgBox(splashNeueVersion1 & "Server.ini" & splashNeueVersion2 & vbCrLf & splashDownload, CType(MsgBoxStyle.Information Or MsgBoxStyle.YesNo, MsgBoxStyle), "Info")
+      answer = MsgBox(splashNeueVersion1 & "Server.ini" & splashNeueVersion2 & vbCrLf & splashDownload, MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "Info")
       If answer = vbYes Then
         ' Server.ini löschen wenn sie noch im Verzeichnis existiert
         ServerFile = System.String.Concat(AppPath, "\server.ini")
@@ -336,7 +336,7 @@ Public NotInheritable Class Form_Intro
     If LVW > LVL Then
       If LogLevel.LogUpdate Then writeLog(LogFile, "LVW > LVL")
 
-      answer = MsgBox(splashNeueVersion1 & "Language.ini" & splashNeueVersion2 & vbCrLf & splashDownload, CType(MsgBoxStyle.Information Or MsgBoxStyle.YesNo, MsgBoxStyle), "Info")
+      answer = MsgBox(splashNeueVersion1 & "Language.ini" & splashNeueVersion2 & vbCrLf & splashDownload, MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "Info")
 
       If answer = vbYes Then
         ' Language.ini löschen wenn sie noch im Verzeichnis existiert
