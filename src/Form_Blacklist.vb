@@ -127,7 +127,7 @@ Public Class Form_Blacklist
         If c >= Asc("0"c) AndAlso c <= Asc("9"c) Then Exit Sub
         ' Swallows the key. Pasted text skips this filter, which is why cmd_add checks every
         ' character again.
-        e.KeyChar = ChrW(0)
+        e.KeyChar = ControlChars.NullChar
 
     End Sub
 

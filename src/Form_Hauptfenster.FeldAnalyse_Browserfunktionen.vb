@@ -298,8 +298,8 @@ Partial Public Class Form_Hauptfenster
     '  durch Klick auf die Schalflächen geschehen oder durch Drücken der Enter-Taste.
     '  Hierzu gibt es eine Ereignisprozedur, die bei jedem Drücken einer Taste im Textfeld abläuft
     Private Sub TBname_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TBname.KeyPress
-        ' Chr(13) is the Enter key. Clearing KeyChar afterwards stops the default beep.
-        If e.KeyChar = Chr(13) Then
+        ' ControlChars.Cr is the Enter key. Clearing KeyChar afterwards stops the default beep.
+        If e.KeyChar = ControlChars.Cr Then
             TB_zu_Liste_hinzufuegen(sender, e)
             ' Damit kein Warnton entsteht, setzt man das Zeichen auf Nothing
             e.KeyChar = Nothing

@@ -129,16 +129,16 @@ Partial Public Class Form_Hauptfenster
                 Form_Entscheidung_GC_Archiv.Height = 177
             End If
             Form_Entscheidung_GC_Archiv.txt_result.Text = txt_gc.Text
-            ' 0 means ask. 5 (yes to all) and 2 (no to all) are set below when an "all" answer is
-            ' chosen. Later archived caches then skip the dialog and reuse that answer through
-            ' DialogResult.
+            ' 0 means ask. Ignore (yes to all) and Cancel (no to all) are set below when an "all"
+            ' answer is chosen. Later archived caches then skip the dialog and reuse that answer
+            ' through DialogResult.
             If BatchEntscheidungC = 0 Then
                 Form_Entscheidung_GC_Archiv.ShowDialog()
             Else
                 Select Case BatchEntscheidungC
-                    Case 5  '5 = Ja an alle
+                    Case Windows.Forms.DialogResult.Ignore  'Ja an alle
                         Form_Entscheidung_GC_Archiv.DialogResult = Windows.Forms.DialogResult.Yes
-                    Case 2  '2 = Nein an alle
+                    Case Windows.Forms.DialogResult.Cancel  'Nein an alle
                         Form_Entscheidung_GC_Archiv.DialogResult = Windows.Forms.DialogResult.No
                 End Select
             End If
@@ -153,7 +153,7 @@ Partial Public Class Form_Hauptfenster
                     If LogLevel.LogGC Then
                         writeLog(LogFile, "alle archived GC loggen")
                     End If
-                    BatchEntscheidungC = 5 '5 = Ja an alle
+                    BatchEntscheidungC = Windows.Forms.DialogResult.Ignore 'Ja an alle
                 Case Windows.Forms.DialogResult.No ' 7
                     If LogLevel.LogGC Then
                         writeLog(LogFile, "archived GC nicht loggen")
@@ -168,7 +168,7 @@ Partial Public Class Form_Hauptfenster
                     If LogLevel.LogGC Then
                         writeLog(LogFile, "alle archived GC nicht loggen")
                     End If
-                    BatchEntscheidungC = 2 '2 = Nein an alle
+                    BatchEntscheidungC = Windows.Forms.DialogResult.Cancel 'Nein an alle
                     Me.Status.Text = mainStatus30
                     If BatchC = False Then
                         Action_running(False)
@@ -203,7 +203,7 @@ Partial Public Class Form_Hauptfenster
                 ' the next double quote. For example, if the text after the ID reads 'abc">Log',
                 ' "abc" is appended. Only the first matching anchor is used.
                 tmpLogURL = tmpLogURL & Mid(Puffer, InStr(LCase(Puffer), LCase(HTcacheLogID)) + Len(HTcacheLogID))
-                tmpLogURL = Mid(tmpLogURL, 1, InStr(tmpLogURL, Chr(34)) - 1)
+                tmpLogURL = Mid(tmpLogURL, 1, InStr(tmpLogURL, ControlChars.Quote) - 1)
                 If LogLevel.LogGC Then
                     writeLog(LogFile, "Cachelog URL = " & tmpLogURL)
                 End If

@@ -42,18 +42,18 @@ Partial Public Class Form_Hauptfenster
     End Sub
 
     Private Sub txt_nummer_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_nummer.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Registry_Wert_schreiben("HKCU", "software\tblogger", "Nummer", txt_nummer.Text)
-            ' Setting KeyChar to Chr(0) consumes the Enter key, so the text box does not handle it
+            ' Setting KeyChar to NullChar consumes the Enter key, so the text box does not handle it
             ' after the value has been stored.
-            e.KeyChar = Chr(0)
+            e.KeyChar = ControlChars.NullChar
         End If
     End Sub
 
     Private Sub txt_nummer_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_nummer.LostFocus
         ' Leaving the field saves the same way as pressing Enter, by passing a made-up Enter key
         ' press to the KeyPress handler.
-        txt_nummer_KeyPress(sender, New KeyPressEventArgs(Chr(13)))
+        txt_nummer_KeyPress(sender, New KeyPressEventArgs(ControlChars.Cr))
     End Sub
 
 
@@ -63,16 +63,16 @@ Partial Public Class Form_Hauptfenster
     End Sub
 
     Private Sub txt_nummer_c_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_nummer_c.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Registry_Wert_schreiben("HKCU", "software\tblogger", "NummerC", txt_nummer_c.Text)
-            e.KeyChar = Chr(0)
+            e.KeyChar = ControlChars.NullChar
         End If
     End Sub
 
     Private Sub txt_nummer_c_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_nummer_c.LostFocus
         ' Leaving the field saves the same way as pressing Enter, by passing a made-up Enter key
         ' press to the KeyPress handler.
-        txt_nummer_c_KeyPress(sender, New KeyPressEventArgs(Chr(13)))
+        txt_nummer_c_KeyPress(sender, New KeyPressEventArgs(ControlChars.Cr))
     End Sub
 
 

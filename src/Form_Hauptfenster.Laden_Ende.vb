@@ -33,7 +33,7 @@ Partial Public Class Form_Hauptfenster
 
         ' Browser major versions below 8 end the whole program at once through End.
         If instance.Version.Major < 8 Then
-            MsgBox(mainBox1a & Chr(13) & Chr(10) & mainBox1b & Chr(13) & Chr(10) & mainBox1c & Chr(13) & Chr(10) &
+            MsgBox(mainBox1a & vbCrLf & mainBox1b & vbCrLf & mainBox1c & vbCrLf &
                    mainBox1d, vbCritical, mainBox1e)
             If LogLevel.Log Then writeLog(LogFile, "Programmende IE < 8")
             End
@@ -71,7 +71,7 @@ Partial Public Class Form_Hauptfenster
         ToolTip1.SetToolTip(Logdatum, mainTip1)
         ToolTip1.SetToolTip(Logdatum_c, mainTip1)
 
-        ToolTip1.SetToolTip(Nummer, mainTip2a & Chr(13) & Chr(10) & mainTip2b)
+        ToolTip1.SetToolTip(Nummer, mainTip2a & vbCrLf & mainTip2b)
 
 
         ' All data files live beside the executable under AppPath.
@@ -89,7 +89,7 @@ Partial Public Class Form_Hauptfenster
                                       AppPath & "\", Nothing, ProxyData)
             If Not DownloadOk Then
                 MsgBox(mainError1 & "Server.ini" & mainError2 &
-                       Chr(13) & Chr(10) & mainError3, vbCritical, mainError4)
+                       vbCrLf & mainError3, vbCritical, mainError4)
                 End
             End If
         End If
@@ -103,7 +103,7 @@ Partial Public Class Form_Hauptfenster
                                       AppPath & "\", Nothing, ProxyData)
             If Not DownloadOk Then
                 MsgBox(mainError1 & "language.ini" & mainError2 &
-                       Chr(13) & Chr(10) & mainError3, vbCritical, mainError4)
+                       vbCrLf & mainError3, vbCritical, mainError4)
                 End
             End If
         End If
@@ -119,7 +119,7 @@ Partial Public Class Form_Hauptfenster
         ' Version-Check: Ini<->Program
         If server.WertLesen("Version", "version", "", 1024) < languageIni Then
             MsgBox(mainError1 & "language.ini" & mainError5 &
-                   Chr(13) & Chr(10) & mainError6, vbCritical, mainError4)
+                   vbCrLf & mainError6, vbCritical, mainError4)
             End
         End If
 
@@ -127,7 +127,7 @@ Partial Public Class Form_Hauptfenster
         ' Version-Check: Ini<->Program
         If server.WertLesen("Version", "version", "", 1024) < serverIni Then
             MsgBox(mainError1 & "Server.ini" & mainError5 &
-                   Chr(13) & Chr(10) & mainError6, vbCritical, mainError4)
+                   vbCrLf & mainError6, vbCritical, mainError4)
             End
         End If
 
@@ -323,7 +323,7 @@ Partial Public Class Form_Hauptfenster
 
             ' A missing date format only warns; startup continues.
             If webDateFormat = "" Then
-                MsgBox("Datumsformat nicht erkannt." & Chr(13) & Chr(10) & "Loggen nicht möglich.",
+                MsgBox("Datumsformat nicht erkannt." & vbCrLf & "Loggen nicht möglich.",
                        MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Error")
             End If
 

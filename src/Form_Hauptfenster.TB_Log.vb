@@ -142,7 +142,7 @@ Partial Public Class Form_Hauptfenster
                     ' the lowercased text, but the cut keeps the original case.
                     goodurl = goodurl + Mid(Puffer, InStr(LCase(Puffer), HTitemTrackCode))
 
-                    goodurl = Mid(goodurl, 1, InStr(goodurl, Chr(34)) - 1)
+                    goodurl = Mid(goodurl, 1, InStr(goodurl, ControlChars.Quote) - 1)
 
                     Exit For
                 End If
@@ -276,10 +276,9 @@ Partial Public Class Form_Hauptfenster
 
                     Form_Entscheidung.txt_result.Text = cntHistoryResult
 
-                    ' BatchEntscheidung holds the integer of a remembered "for all" choice: 0
-                    ' means ask, 5 is DialogResult.Ignore (log all again) and 2 is
-                    ' DialogResult.Cancel (skip all). A stored choice is applied by presetting
-                    ' DialogResult on the dialog instead of showing it.
+                    ' BatchEntscheidung holds a remembered "for all" choice: 0 means ask,
+                    ' DialogResult.Ignore logs all again and DialogResult.Cancel skips all. A stored
+                    ' choice is applied by presetting DialogResult on the dialog instead of showing it.
                     If BatchEntscheidung = 0 Then
 
                         Form_Entscheidung.ShowDialog()
@@ -287,8 +286,8 @@ Partial Public Class Form_Hauptfenster
                     Else
 
                         Select Case BatchEntscheidung
-                            Case 5 : Form_Entscheidung.DialogResult = Windows.Forms.DialogResult.Yes
-                            Case 2 : Form_Entscheidung.DialogResult = Windows.Forms.DialogResult.No
+                            Case Windows.Forms.DialogResult.Ignore : Form_Entscheidung.DialogResult = Windows.Forms.DialogResult.Yes
+                            Case Windows.Forms.DialogResult.Cancel : Form_Entscheidung.DialogResult = Windows.Forms.DialogResult.No
                         End Select
 
                     End If
@@ -301,7 +300,7 @@ Partial Public Class Form_Hauptfenster
                         Case Windows.Forms.DialogResult.Ignore
                             If LogLevel.LogTB Then writeLog(LogFile, "alle erneut loggen")
 
-                            BatchEntscheidung = 5
+                            BatchEntscheidung = Windows.Forms.DialogResult.Ignore
 
                         Case Windows.Forms.DialogResult.No
                             If LogLevel.LogTB Then writeLog(LogFile, "nicht erneut loggen")
@@ -315,7 +314,7 @@ Partial Public Class Form_Hauptfenster
                         Case Windows.Forms.DialogResult.Cancel
                             If LogLevel.LogTB Then writeLog(LogFile, "alle nicht erneut loggen")
 
-                            BatchEntscheidung = 2
+                            BatchEntscheidung = Windows.Forms.DialogResult.Cancel
                             Status.Text = mainStatus15
                             If Batch = False Then
                                 Call Action_running(False)

@@ -390,12 +390,12 @@ Public NotInheritable Class Form_Intro
     Dim datei As System.IO.StreamWriter
     datei = New System.IO.StreamWriter(AppPath & "\update.ini", False)
     datei.WriteLine("[update]")
-    datei.WriteLine("AppPath= " & Chr(34) & AppPath & Chr(34))
-    datei.WriteLine("PrgPath= " & Chr(34) & PrgPath & Chr(34))
-    datei.WriteLine("alteDatei= " & Chr(34) & alteDatei & Chr(34))
-    datei.WriteLine("neueDatei= " & Chr(34) & neueDatei & Chr(34))
-    datei.WriteLine("alteVersion= " & Chr(34) & pvl & Chr(34))
-    datei.WriteLine("neueVersion= " & Chr(34) & pvw & Chr(34))
+    datei.WriteLine("AppPath= " & ControlChars.Quote & AppPath & ControlChars.Quote)
+    datei.WriteLine("PrgPath= " & ControlChars.Quote & PrgPath & ControlChars.Quote)
+    datei.WriteLine("alteDatei= " & ControlChars.Quote & alteDatei & ControlChars.Quote)
+    datei.WriteLine("neueDatei= " & ControlChars.Quote & neueDatei & ControlChars.Quote)
+    datei.WriteLine("alteVersion= " & ControlChars.Quote & pvl & ControlChars.Quote)
+    datei.WriteLine("neueVersion= " & ControlChars.Quote & pvw & ControlChars.Quote)
     datei.Close()
 
     If LogLevel.LogUpdate Then writeLog(LogFile, "update.ini angelegt")
