@@ -5,7 +5,7 @@ Module Module_Dateidownload
 
     ' Methode zum Download von Dateien
     Public Function DownloadItem(ByVal sURL As String, ByVal strFile As String, ByVal strFolder As String, Optional ByVal progressB As ProgressBar = Nothing, Optional ByVal ProxyInfo As proxyAccount = Nothing) As Boolean
-        Dim iResponse As HttpWebRequest
+        Dim iRequest As HttpWebRequest
         Dim iwebResp As HttpWebResponse
         Dim iBReader As BinaryReader
         Dim iBWriter As BinaryWriter
@@ -23,14 +23,14 @@ Module Module_Dateidownload
             boolProgressOk = False
         End Try
         Try
-            iResponse = WebRequest.Create(sURL)
+            iRequest = WebRequest.Create(sURL)
             ' ProxyInfo is a Structure, so when omitted all fields are Nothing and no credentials
             ' are set.
             If ProxyInfo.Username IsNot Nothing Then
-                iResponse.Proxy.Credentials = New System.Net.NetworkCredential(ProxyInfo.Username, ProxyInfo.Passwort, ProxyInfo.Domain)
+                iRequest.Proxy.Credentials = New System.Net.NetworkCredential(ProxyInfo.Username, ProxyInfo.Passwort, ProxyInfo.Domain)
 
             End If
-            iwebResp = iResponse.GetResponse()
+            iwebResp = iRequest.GetResponse()
             ' ContentLength is -1 when the server sends no length; a negative Maximum throws and
             ' ends in the error box below.
             If boolProgressOk Then _
