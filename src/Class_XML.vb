@@ -1,4 +1,4 @@
-Imports System.xml
+Imports System.Xml
 
 ''' <summary>
 ''' Declares no members, so an instance has only Object behavior.

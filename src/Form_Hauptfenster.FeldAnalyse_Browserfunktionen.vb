@@ -430,7 +430,7 @@ Partial Public Class Form_Hauptfenster
             If e.MaximumProgress < .Value Then
                 .Value = 0
             End If
-            ' Non-positive maximum values leave the bar unchanged, and 411 likewise skips
+            ' Non-positive maximum values leave the bar unchanged, and the check inside likewise skips
             ' non-positive progress.
             If e.MaximumProgress > 0 Then
                 .Maximum = e.MaximumProgress

@@ -1,7 +1,7 @@
 Partial Public Class Form_Hauptfenster
     Inherits System.Windows.Forms.Form
 
-#Region ""
+#Region "Logon_Button"
 
     ''' <summary>
     ''' Sets the signed-in or signed-out interface state. With forceLogoff the page text is ignored
@@ -106,7 +106,7 @@ Partial Public Class Form_Hauptfenster
 
 #End Region
 
-#Region "LogFeldAnalysr"
+#Region "LogFeldAnalyse"
     ''' <summary>
     ''' Checks the log form's select, input and textarea fields against the known field names. A
     ''' renamed field is adopted and saved under section LOG of ServerFile. If the number of
