@@ -464,20 +464,20 @@ Partial Public Class Form_Hauptfenster
             Do
                 Application.DoEvents()
                 Thread.Sleep(250)
-                value = .ReadyState
+                browserReadyState = .ReadyState
                 ' Document or Body can be Nothing during navigation. That exception is swallowed
                 ' and result reset to "" so the next poll tries again.
                 Try
                     ' The body is read in every state except Loading, so Interactive pages can
                     ' also end the loop through the "</html>" test.
-                    If value <> WebBrowserReadyState.Loading Then
+                    If browserReadyState <> WebBrowserReadyState.Loading Then
                         result = .Document.Body.OuterHtml.ToString
                     End If
                 Catch ex As Exception
                     result = ""
                 End Try
 
-            Loop Until value = WebBrowserReadyState.Complete Or result.Contains("</html>")
+            Loop Until browserReadyState = WebBrowserReadyState.Complete Or result.Contains("</html>")
         End With
     End Sub
     Private Function Nav_To_Complete(ByVal Browser As WebBrowser, ByVal URL As String) As String
@@ -496,16 +496,16 @@ Partial Public Class Form_Hauptfenster
             Do
                 Application.DoEvents()
                 Thread.Sleep(250)
-                value = .ReadyState
+                browserReadyState = .ReadyState
                 Try
-                    If value <> WebBrowserReadyState.Loading Then
+                    If browserReadyState <> WebBrowserReadyState.Loading Then
                         result = .Document.Body.OuterHtml.ToString
                     End If
                 Catch ex As Exception
                     result = ""
                 End Try
 
-            Loop Until value = WebBrowserReadyState.Complete Or result.Contains("</html>")
+            Loop Until browserReadyState = WebBrowserReadyState.Complete Or result.Contains("</html>")
         End With
         ' The body markup from the final poll, or "" if reading it failed on that poll.
         Return result

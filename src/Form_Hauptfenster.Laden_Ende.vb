@@ -46,9 +46,9 @@ Partial Public Class Form_Hauptfenster
         ' passes, so a page that stays Interactive does not hold up startup.
         Do
             Application.DoEvents()
-            value = instance.ReadyState
-            If value = WebBrowserReadyState.Interactive Then i += 1
-        Loop Until value = WebBrowserReadyState.Complete Or i = 3
+            browserReadyState = instance.ReadyState
+            If browserReadyState = WebBrowserReadyState.Interactive Then i += 1
+        Loop Until browserReadyState = WebBrowserReadyState.Complete Or i = 3
 
         instance.ScriptErrorsSuppressed = True
 

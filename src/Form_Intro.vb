@@ -453,8 +453,8 @@ Public NotInheritable Class Form_Intro
       ie.Navigate("about:blank")
       Do
         Application.DoEvents()
-        value = ie.ReadyState
-      Loop Until value = WebBrowserReadyState.Complete
+        browserReadyState = ie.ReadyState
+      Loop Until browserReadyState = WebBrowserReadyState.Complete
       ie = Nothing
 
     Catch e As Exception

@@ -147,7 +147,7 @@ Module Module_Variablen
     Public Programmversion As String
 
     '@ STA CLASS fuer asynchrones Download der WebSeiten
-    Public value As WebBrowserReadyState ' Property fuer ReadyState
+    Public browserReadyState As WebBrowserReadyState ' Property fuer ReadyState
     ''' <summary>
     ''' One shared WebBrowser reference for the whole program. WebBrowser works only on an STA
     ''' thread.
