@@ -122,8 +122,8 @@ Public NotInheritable Class Form_Intro
     ' Text des Versionsabschnitts festlegen.
     Version.Text = "Programmversion " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision
 
-    ServerFile = System.String.Concat(AppPath, "\server.ini")
-    LanguageFile = System.String.Concat(AppPath, "\language.ini")
+    ServerFile = AppPath & "\server.ini"
+    LanguageFile = AppPath & "\language.ini"
 
     'Version umwandlunge für typgerechtem Vergleich
     PVL = String.Format("{0:000}.{1:000}.{2:000}", My.Application.Info.Version.Major, My.Application.Info.Version.Minor, My.Application.Info.Version.Revision)
@@ -133,14 +133,14 @@ Public NotInheritable Class Form_Intro
     If My.Computer.FileSystem.FileExists(ServerFile) Then
       ini.Pfad = ServerFile
       SVL = String.Format("{0:000}", Val(ini.WertLesen("version", "Version")))
-      lbl_server.Text = System.String.Concat("Serverdateiversion ", String.Format("{0:000}", Val(SVL)))
+      lbl_server.Text = "Serverdateiversion " & String.Format("{0:000}", Val(SVL))
     End If
 
     ' Installierte Languageversion lesen
     If My.Computer.FileSystem.FileExists(LanguageFile) Then
       ini.Pfad = LanguageFile
       LVL = String.Format("{0:000}", Val(ini.WertLesen("version", "Version")))
-      lbl_language.Text = System.String.Concat("Languagedateiversion ", String.Format("{0:000}", Val(LVL)))
+      lbl_language.Text = "Languagedateiversion " & String.Format("{0:000}", Val(LVL))
     End If
 
     If LogLevel.LogUpdate Then writeLog(LogFile, "PVL = " & PVL)
@@ -183,7 +183,7 @@ Public NotInheritable Class Form_Intro
     'Begin der Versionsdownloads
     'Wenn Nodl exists dann keinen Download vornehmen
     'ggf. die alte verison löschen und dann laden
-    ServerFile = System.String.Concat(AppPath, "\version.ini")
+    ServerFile = AppPath & "\version.ini"
     If Not My.Computer.FileSystem.FileExists(AppPath & "\nodl") Then
       'Nodl not exists
 
@@ -257,8 +257,8 @@ Public NotInheritable Class Form_Intro
     EingabeArray = Split(PVW, ".")
     ReDim Preserve EingabeArray(2)
     lbl_Webver.Text = "Programmversion im Web: " & Val(EingabeArray(0)) & "." & Val(EingabeArray(1)) & "." & Val(EingabeArray(2))
-    lbl_WEBsver.Text = System.String.Concat("Serverdatei im Web: ", SVW)
-    lbl_WEBlanguage.Text = System.String.Concat("Languagedatei im Web: ", LVW)
+    lbl_WEBsver.Text = "Serverdatei im Web: " & SVW
+    lbl_WEBlanguage.Text = "Languagedatei im Web: " & LVW
 
     Cursor = Cursors.Default
 
@@ -322,7 +322,7 @@ Public NotInheritable Class Form_Intro
       answer = MsgBox(splashNeueVersion1 & "Server.ini" & splashNeueVersion2 & vbCrLf & splashDownload, MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "Info")
       If answer = vbYes Then
         ' Server.ini löschen wenn sie noch im Verzeichnis existiert
-        ServerFile = System.String.Concat(AppPath, "\server.ini")
+        ServerFile = AppPath & "\server.ini"
         If My.Computer.FileSystem.FileExists(ServerFile) Then
           My.Computer.FileSystem.DeleteFile(ServerFile)
           If LogLevel.LogUpdate Then writeLog(LogFile, "alte Server.ini geloescht")
@@ -340,7 +340,7 @@ Public NotInheritable Class Form_Intro
 
       If answer = vbYes Then
         ' Language.ini löschen wenn sie noch im Verzeichnis existiert
-        LanguageFile = System.String.Concat(AppPath, "\language.ini")
+        LanguageFile = AppPath & "\language.ini"
         If My.Computer.FileSystem.FileExists(LanguageFile) Then
           My.Computer.FileSystem.DeleteFile(LanguageFile)
           If LogLevel.LogUpdate Then writeLog(LogFile, "alte language.ini geloescht")
