@@ -430,8 +430,8 @@ Partial Public Class Form_Hauptfenster
             If e.MaximumProgress < .Value Then
                 .Value = 0
             End If
-            ' Non-positive maximum values leave the bar unchanged, and the check inside likewise skips
-            ' non-positive progress.
+            ' Non-positive maximum values leave the bar unchanged, and the check inside likewise
+            ' skips non-positive progress.
             If e.MaximumProgress > 0 Then
                 .Maximum = e.MaximumProgress
                 If e.CurrentProgress > 0 Then

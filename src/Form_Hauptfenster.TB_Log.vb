@@ -277,8 +277,9 @@ Partial Public Class Form_Hauptfenster
                     Form_Entscheidung.txt_result.Text = cntHistoryResult
 
                     ' BatchEntscheidung holds a remembered "for all" choice: 0 means ask,
-                    ' DialogResult.Ignore logs all again and DialogResult.Cancel skips all. A stored
-                    ' choice is applied by presetting DialogResult on the dialog instead of showing it.
+                    ' DialogResult.Ignore logs all again and DialogResult.Cancel skips all. A
+                    ' stored choice is applied by presetting DialogResult on the dialog instead of
+                    ' showing it.
                     If BatchEntscheidung = 0 Then
 
                         Form_Entscheidung.ShowDialog()
